@@ -1,0 +1,53 @@
+Partial Class Form_Main
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents RegisterHinzufügenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RegisterUmbenennenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RegisterLöschenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LinkEintragHinzufügenTSMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LinkAendernTSMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LinkLoeschenTSMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents TreeView1 As System.Windows.Forms.TreeView
+    Friend WithEvents ToolStrip2 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStrip3 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStrip4 As System.Windows.Forms.ToolStrip
+    Friend WithEvents TSB_NeuBaumEintrag As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ContextMenuStrip_Baum As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents TSMI_Neu_gleicheEbene As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TSMI_Neu_untergeordnet As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TSMI_Aendern As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TSMI_Loeschen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TS_NeuRegister As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripLabel2 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents TSBut_NeuLink As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents TSBut_Einstellungen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TSBut_Buttons As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TSBut_Liste1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSplitButton1 As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents Liste3ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Liste2ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Liste1ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripButton2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TSBut_Explorer As System.Windows.Forms.ToolStripButton
+    Friend WithEvents LiNachOben_TSMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LiNachUnten_TSMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents NachObenVerschiebenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NachUntenVerschiebenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RegisterNachVornToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RegisterNachHintenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents TSB_Schloss As System.Windows.Forms.ToolStripButton
+End Class
