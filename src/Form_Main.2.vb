@@ -66,7 +66,7 @@ Partial Public Class Form_Main
         ' Trial only. Row 27 of Daten stores the first user as "name|hash"; lon_Zahl 0 means no
         ' user is stored yet.
         If sevLock_IsRegistered() = 0 Then  'Testversion
-            Dim db As New Class_User
+            Dim db As New Class_PC_BS_USER
             Dim sName, sUser As String
             sName = Trim(db.Get_UserName)
             db = Nothing

@@ -562,6 +562,20 @@ Partial Public Class Form_Main
 
     End Sub
 
+    ' Mirror of FlowLayoutPanel_MouseDown: the button's Name holds the link ID, and the context
+    ' menu shows the link entries only.
+    Private Sub Button_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        Me.ID_buttonCM = New System.Guid(CType(sender, System.Windows.Forms.Button).Name)
+        With Me.ContextMenuStrip1
+            For Each item As ToolStripItem In .Items
+                If item.Name.StartsWith("Register") Then item.Visible = False
+                If item.Name.StartsWith("Link") Then item.Visible = True
+            Next
+            .Items("ToolStripSeparator1").Visible = False
+        End With
+
+    End Sub
+
     Private Sub ContextMenuStrip1_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip1.Opening
         ' In list view every menu item is shown, because no per-item mouse handler narrows the
         ' menu.

@@ -8,27 +8,6 @@ Partial Public Class Form_Main
 
 #Region "Variablen"
 
-    <System.Runtime.InteropServices.DllImport("user32.dll", SetLastError:=True)> _
-Private Shared Function SetWindowPos( _
-ByVal hWnd As IntPtr,
-ByVal hWndInsertAfter As IntPtr,
-ByVal X As Integer,
-ByVal Y As Integer,
-ByVal cx As Integer,
-ByVal cy As Integer,
-ByVal uFlags As Integer
-) As Boolean
-    End Function
-    <System.Runtime.InteropServices.DllImport("user32.dll", CharSet:=System.Runtime.InteropServices.CharSet.Auto, SetLastError:=True)>
-    Private Shared Function FindWindow(ByVal lpClassName As String, ByVal lpWindowName As String) As IntPtr
-
-    End Function
-
-    <System.Runtime.InteropServices.DllImport("user32", ExactSpelling:=True, CharSet:=System.Runtime.InteropServices.CharSet.Ansi, SetLastError:=True)> _
-    Private Shared Function GetWindowRect(ByVal hwnd As IntPtr, _
-    ByRef lpRect As RECT) As Integer
-        ' Ignore the return value
-    End Function
 
     Private Structure RECT
         Public Left As Integer

@@ -74,7 +74,7 @@ Public Class Form_ProgStart_Testversion
 
         If Lizenz.sevLock_IsRegistered <> 0 Then
 
-            strWert1 = Left(Lizenz.sevLock_GetUserData(Lizenz.eUserData.UserOtherInfo), 3)
+            strWert1 = Strings.Left(Lizenz.sevLock_GetUserData(Lizenz.eUserData.UserOtherInfo), 3)
             If IsNumeric(strWert1) = True Then
                 l_Funck = Val(strWert1)
             Else

@@ -1,0 +1,68 @@
+' Hilfen der Tests: frische Benutzerdaten je Test, der Programmstart wie My.MyApplication ihn macht,
+' und ein Timer auf dem UI-Thread, der die modalen Dialoge und Meldungen des Programms beantwortet.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Module TestHilfe
+    ''' <summary>Titel und Text jeder Meldung, die der Timer beantwortet hat.</summary>
+    Public Meldungen As New List(Of String)
+    ''' <summary>Ein String klickt den Knopf dieses Textes in der nächsten Meldung, eine Action(Of Form) bedient den nächsten anderen Dialog.</summary>
+    Private Antworten As New Queue(Of Object)
+    Private Erledigt As New HashSet(Of Form)
+    Private WithEvents Uhr As Timer
+
+    ''' <summary>Frischer Ordner für die Benutzerdaten, frischer Programmzustand; gibt den Ordner von starter.ini und Datenbank.</summary>
+    Public Function NeueUmgebung() As String
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Path.GetTempPath(), "starter-test-" & Guid.NewGuid().ToString("N")))
+        Meldungen.Clear() : Antworten.Clear() : Erledigt.Clear()
+        If Uhr IsNot Nothing Then Uhr.Dispose()
+        Uhr = New Timer With {.Interval = 50}
+        M_Prog.oDBank = New DBank : M_Prog.oDB = New DB.Class_DB_Access : M_Prog.Schutz = True
+        Global.Starter.My.MySettings.Default.Reset()
+        Return New DirectoryInfo(My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData).Parent.FullName
+    End Function
+
+    Public Sub Antworte(ParamArray a() As Object)
+        For Each x In a : Antworten.Enqueue(x) : Next
+        Uhr.Start()
+    End Sub
+
+    Private Sub Uhr_Tick(sender As Object, e As EventArgs) Handles Uhr.Tick
+        Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso Not Erledigt.Contains(x))
+        If f Is Nothing Then Exit Sub
+        Erledigt.Add(f)
+        If f.GetType().Name = "MessageBoxForm" Then
+            Meldungen.Add(f.Text & ": " & f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+            Dim knopf = If(Antworten.Count > 0 AndAlso TypeOf Antworten.Peek() Is String, CStr(Antworten.Dequeue()), "")
+            Dim b = f.Controls.OfType(Of Button)().FirstOrDefault(Function(x) knopf = "" OrElse x.Text = knopf)
+            b.PerformClick()
+        ElseIf Antworten.Count > 0 AndAlso TypeOf Antworten.Peek() Is Action(Of Form) Then
+            CType(Antworten.Dequeue(), Action(Of Form))(f)
+        Else
+            f.Close()
+        End If
+    End Sub
+
+    ''' <summary>Lässt die Nachrichtenschleife laufen, bis die Bedingung gilt (höchstens einige Sekunden).</summary>
+    Public Sub Warte(bis As Func(Of Boolean), Optional ms As Integer = 5000)
+        Dim sw = Stopwatch.StartNew()
+        Do Until bis() OrElse sw.ElapsedMilliseconds > ms
+            Application.DoEvents() : Threading.Thread.Sleep(10)
+        Loop
+    End Sub
+
+    ''' <summary>Startet das Programm wie My.MyApplication: Hauptfenster aus My.Forms, zeigen, bis Shown gelaufen ist.</summary>
+    Public Function Starte() As Form_Main
+        Dim f = Global.Starter.My.MyProject.Forms.Form_Main
+        Uhr.Start()
+        f.Show()
+        Warte(Function() f.IsDisposed OrElse f.TreeView1.Nodes.Count > 0, 1500)
+        Return f
+    End Function
+
+    Public Sub Beende(f As Form_Main)
+        Uhr.Start()
+        If Not f.IsDisposed Then f.Close()
+        Warte(Function() f.IsDisposed, 3000)
+        If M_Prog.oDB.Conn.State <> ConnectionState.Closed Then M_Prog.oDB.Conn.Close()
+    End Sub
+End Module
