@@ -41,6 +41,8 @@ Public Class Class_DBTabelle
             DT.Clear()
             DA = New System.Data.OleDb.OleDbDataAdapter(SQL, Conn)
             CB = New System.Data.OleDb.OleDbCommandBuilder(DA)
+            ' Zeilen nur über den Schlüssel finden: lon_Aufrufe zählt OeffneLink direkt in der DB hoch
+            CB.ConflictOption = ConflictOption.OverwriteChanges
             DA.Fill(DT)
         Catch ex As Exception
             Class_Fehler.Fehler(ex, "Class_DBTabelle > DT_aus_DB_fuellen_mit_Commandbuilder")

@@ -81,9 +81,10 @@ Public Class Form_Einstellungen
         Dim oDirInfo1 As New IO.DirectoryInfo(My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData)
         Dim Ebene1 As String = oDirInfo1.Parent.FullName
         Dim oDatei As New Class_Datei
-        Dim strImVordergrund As String = oDatei.INIRead(IO.Path.Combine(Ebene1, "starter.ini"), "Einstellungen", "ImVordergrund")
+        Dim strImVordergrund As String = oDatei.INIRead(IO.Path.Combine(Ebene1, "starter.ini"), "Einstellungen", "ImVordergrund", "True")
         ' Only the exact text "True" selects the foreground option, which is what Boolean.ToString
-        ' writes in ImVordergrund_speichern. A missing or any other value selects Hintergrund.
+        ' writes in ImVordergrund_speichern. A missing value is "True", as in Form_Main. Any other
+        ' value selects Hintergrund.
         If strImVordergrund = "True" Then
             Me.rad_Vordergrund.Checked = True
         Else

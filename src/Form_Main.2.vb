@@ -155,15 +155,14 @@ Partial Public Class Form_Main
             Exit Sub
         End If
 
+		ButBreite = My.Settings.ButBreite
+        butHoehe = My.Settings.ButHoehe
 		TreeView_Einlesen(Guid.Empty, Guid.Empty)
         Try
             ' With an empty tree TopNode is Nothing; the error is ignored.
             TreeView1.SelectedNode = TreeView1.TopNode
 		Catch ex As Exception
 		End Try
-
-		ButBreite = My.Settings.ButBreite
-        butHoehe = My.Settings.ButHoehe
 
 		If My.Settings.TreeEin Then
 			TreeView1.CollapseAll()

@@ -100,9 +100,8 @@ Partial Public Class Form_Main
     Private Sub ListView_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
 
         Try
-            ' Sub-item 1 holds the target that is started. A failure shows the message together
-            ' with that target.
-            Process.Start(CType(sender, ListView).SelectedItems(0).SubItems(1).Text.ToString)
+            ' Sub-item 1 holds the target; OeffneLink starts and counts it like a button click.
+            OeffneLink(CType(sender, ListView).SelectedItems(0).SubItems(1).Text.ToString)
         Catch ex As Exception
             MessageBox.Show(ex.Message & vbCrLf & vbCrLf & CType(sender, ListView).SelectedItems(0).SubItems(1).Text.ToString, "Fehler")
         End Try

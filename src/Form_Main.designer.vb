@@ -589,6 +589,7 @@ Partial Class Form_Main
         Me.Controls.Add(Me.SplitContainer1)
         Me.Controls.Add(Me.Panel1)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.KeyPreview = True
         Me.MinimumSize = New System.Drawing.Size(800, 100)
         Me.Name = "Form_Main"
         Me.SizeGripStyle = System.Windows.Forms.SizeGripStyle.Show

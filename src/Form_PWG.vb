@@ -138,6 +138,7 @@ Public Class Form_PWG
 
         oDB.Conn.Open()
         Anz = dbCmd.ExecuteNonQuery
+        oDB.Conn.Close()
 
         If Anz > 0 Then
             Meldung = New ToolTip

@@ -1,0 +1,159 @@
+' Job 10: Datenbankpflege im Reiter "Datenbank" der Einstellungen: sichern, wiederherstellen, komprimieren, SQL-Datei, neu nummerieren.
+Public Class DatenbankpflegeTests
+    Private ReadOnly Ordner As String = NeueUmgebung()
+    Private ReadOnly Haupt As Form_Main
+    Private ReadOnly Reg As New cRegister
+
+    Public Sub New()
+        Antworte(New Action(Of Form)(Sub(f) CType(f, Form_ProgStart_Testversion).but_OK.PerformClick()))
+        Haupt = Starte()
+        Dim b As New cBaum With {.Bezeichnung = "Kat", .lfdNr = 0}
+        b.DatenSpeichernInDB(M_Prog.eAenderArt.Neu)
+        Reg.idBaum = b.ID : Reg.Bezeichnung = "Reg" : Reg.lfdNr = 0
+        Reg.DatenSpeichernInDB(M_Prog.eAenderArt.Neu)
+    End Sub
+
+    Private Function NeuerLink(text As String, lfdNr As Long, Optional r As cRegister = Nothing) As Guid
+        Dim l As New cLinks With {.Text = text, .UrlPfad = "http://" & text, .idRegister = If(r, Reg).ID, .lfdNr = lfdNr}
+        l.DatenSpeichernInDB(M_Prog.eAenderArt.Neu)
+        Return l.ID
+    End Function
+
+    Private Function Wert(sql As String) As Object
+        Return DB_Scalar(sql, M_Prog.oDB.Conn)
+    End Function
+
+    ''' <summary>Öffnet die Einstellungen wie das Hauptfenster, klickt im Reiter "Datenbank" einen Knopf und schließt den Dialog danach.</summary>
+    Private Sub ImDialog(knopf As Func(Of Form_Einstellungen, Button), ParamArray antworten() As Object)
+        Antworte(New Action(Of Form)(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                                          Dim ein = CType(f, Form_Einstellungen)
+                                                                          ein.TabControl1.SelectedTab = ein.TabPage2
+                                                                          knopf(ein).PerformClick()
+                                                                          If Not f.IsDisposed Then f.Close()
+                                                                      End Sub))))
+        Antworte(antworten)
+        Haupt.TSBut_Einstellungen.PerformClick()
+    End Sub
+
+    ''' <summary>Beantwortet Monos Datei-Dialog (ein modales Formular, sein Feld owner ist der FileDialog): Dateiname eintragen, Öffnen/Speichern klicken; Nothing bricht ab.</summary>
+    Private Shared Function Datei(name As String) As Action(Of Form)
+        Return Sub(f)
+                   Dim nf = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                   Dim dlg = f.GetType().GetField("owner", nf).GetValue(f)
+                   If name Is Nothing Then f.Close() : Exit Sub
+                   CType(GetType(FileDialog).GetField("fileNameComboBox", nf).GetValue(dlg), ComboBox).Text = name
+                   CType(GetType(FileDialog).GetField("openSaveButton", nf).GetValue(dlg), Button).PerformClick()
+               End Sub
+    End Function
+
+    <Fact>
+    Public Sub Sichern_schreibt_Zip_und_komprimiert_auf_Ja()
+        NeuerLink("a", 0)
+        Dim zip = Path.Combine(Ordner, "sich.zip")
+        Dim groesse = New FileInfo(M_Prog.oDB.Get_DBPfadDatei).Length
+        ImDialog(Function(e) e.But_DBsichern, Datei(zip), "OK", "Yes", "OK")
+        Using z = Compression.ZipFile.OpenRead(zip)
+            Assert.Equal("starter.mdb", z.Entries.Single().Name)
+            Assert.Equal(groesse, z.Entries.Single().Length)
+        End Using
+        Assert.Contains(Meldungen, Function(m) m.StartsWith("Datenbank erfolgreich komprimiert"))
+        Assert.Equal(1, CInt(Wert("SELECT COUNT(*) FROM Links")))
+        Beende(Haupt)
+    End Sub
+
+    <Fact>
+    Public Sub Wiederherstellen_aus_Zip_ersetzt_Datenbank_fragt_einmal_und_startet_neu()
+        NeuerLink("a", 0)
+        Dim zip As String = Nothing
+        Call New Class_ZipSev().DatensicherungInZipDatei(1, Ordner, False, False, zip, False)
+        NeuerLink("b", 1)
+        ' Application.Restart schließt unter Mono alle Fenster (Application.Exit) und startet "mono" mit den Argumenten
+        ' dieses Prozesses, hier also den Testlauf: im Test startet statt mono /bin/true.
+        GetType(Form).Assembly.GetType("System.MonoToolsLocator").GetField("Mono").SetValue(Nothing, "/bin/true")
+        ImDialog(Function(e) e.But_DBImport, Datei(zip), "OK", "OK")
+        Warte(Function() Haupt.IsDisposed)
+        Assert.True(Haupt.IsDisposed)
+        Assert.Single(Meldungen, Function(m) m.StartsWith("Datenbank wiederherstellen: Die Datenbank wurde wiederhergestellt"))
+        Assert.Contains(Meldungen, Function(m) m.Contains("wird jetzt neu gestartet"))
+        Assert.Equal("a", Wert("SELECT txt_Text FROM Links"))
+
+        Antworte(New Action(Of Form)(Sub(f) CType(f, Form_ProgStart_Testversion).but_OK.PerformClick()))
+        Dim neu = Starte()
+        Assert.Equal("Kat", neu.TreeView1.Nodes(0).Text)
+        Beende(neu)
+    End Sub
+
+    <Fact>
+    Public Sub Komprimieren_verkleinert_Datei_an_Ort_und_Stelle()
+        For i = 0 To 99 : NeuerLink("x" & i, i) : Next
+        db_ExecuteNonQuery("DELETE * FROM Links WHERE lon_lfdNr>0", M_Prog.oDB.Conn)
+        ImDialog(Function(e) e.but_komprimieren, "Yes", "OK")
+        Dim m = Meldungen.Single(Function(x) x.StartsWith("Datenbank erfolgreich komprimiert"))
+        Dim kb = Text.RegularExpressions.Regex.Match(m, "von (\d+) KB auf (\d+) KB")
+        Assert.True(CInt(kb.Groups(2).Value) < CInt(kb.Groups(1).Value), m)
+        Assert.Equal(CLng(kb.Groups(2).Value), CLng(Math.Round(New FileInfo(M_Prog.oDB.Get_DBPfadDatei).Length / 1024)))
+        Assert.False(File.Exists(M_Prog.oDB.Get_DBPfadDatei & ".bak"))
+        Assert.Equal("x0", Wert("SELECT txt_Text FROM Links"))
+        NeuerLink("y", 1)
+        Assert.Equal(2, CInt(Wert("SELECT COUNT(*) FROM Links")))
+        Beende(Haupt)
+    End Sub
+
+    <Fact>
+    Public Sub SQL_Datei_fuehrt_Anweisungen_aus_und_meldet_Fehler_einzeln()
+        Dim sql = Path.Combine(Ordner, "a.sql")
+        File.WriteAllText(sql, "INSERT INTO Baum (ID, txt_Bezeichnung, lon_lfdNr, jn__gesperrt)" & vbLf &
+                               "  VALUES ({Guid {" & Guid.NewGuid().ToString & "}}, 'aus SQL', 1, False);" & vbLf &
+                               "INSERT INTO Fehlt (ID) VALUES (1);" & vbLf & vbLf &
+                               "UPDATE Baum SET txt_Bezeichnung='neu' WHERE lon_lfdNr=1;" & vbLf)
+        Dim ergebnis = ""
+        ImDialog(Function(e) e.But_SQLDateiEinlesen,
+                 New Action(Of Form)(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                                          CType(f, Form_SQLausDatei).but_DateiWaehlen.PerformClick()
+                                                                          ergebnis = CType(f, Form_SQLausDatei).txt_Ergebnis.Text
+                                                                          f.Close()
+                                                                      End Sub))),
+                 Datei(sql))
+        Assert.Contains("ausgeführt: 2", ergebnis)
+        Assert.Contains("fehlgeschlagen: 1", ergebnis)
+        Assert.Contains("Nr. 2: INSERT INTO Fehlt", ergebnis)
+        Assert.Equal("neu", Wert("SELECT txt_Bezeichnung FROM Baum WHERE lon_lfdNr=1"))
+        Beende(Haupt)
+    End Sub
+
+    <Fact>
+    Public Sub Neu_nummerieren_zaehlt_Links_je_Register_ab_null_in_ihrer_Reihenfolge()
+        Dim r2 As New cRegister With {.idBaum = Reg.idBaum, .Bezeichnung = "Reg2", .lfdNr = 1}
+        r2.DatenSpeichernInDB(M_Prog.eAenderArt.Neu)
+        Dim ids = {NeuerLink("a", 5), NeuerLink("b", 2), NeuerLink("c", 9), NeuerLink("d", 3, r2), NeuerLink("e", 1, r2)}
+        ImDialog(Function(e) e.But_Neunummerierung, "Yes", "OK")
+        Dim nr = ids.Select(Function(id) CInt(Wert("SELECT lon_lfdNr FROM Links WHERE ID={Guid {" & id.ToString & "}}"))).ToArray()
+        Assert.Equal({1, 0, 2, 1, 0}, nr)
+        Assert.Contains(Meldungen, Function(m) m.Contains("neu nummeriert"))
+        Beende(Haupt)
+    End Sub
+
+    <Fact>
+    Public Sub Abbrechen_aendert_nichts_und_mdb_Kopie_wird_einmal_gefragt_eingespielt()
+        NeuerLink("a", 7)
+        Dim kopie = Path.Combine(Ordner, "kopie.mdb")
+        File.Copy(M_Prog.oDB.Get_DBPfadDatei, kopie)
+        NeuerLink("b", 8)
+
+        ' Wiederherstellen abgebrochen: kein Neustart, Daten unverändert
+        ImDialog(Function(e) e.But_DBImport, Datei(Nothing))
+        Assert.False(Haupt.IsDisposed)
+        Assert.Equal(2, CInt(Wert("SELECT COUNT(*) FROM Links")))
+        ' Neu nummerieren mit Nein: nichts geändert
+        ImDialog(Function(e) e.But_Neunummerierung, "No")
+        Assert.Equal(7, CInt(Wert("SELECT MIN(lon_lfdNr) FROM Links")))
+
+        ' eine einfache .mdb-Kopie ersetzt die Datenbank; der zweite Aufruf fragt nicht mehr
+        Dim ds As New Form_DS
+        Antworte(Datei(kopie), "OK")
+        Assert.True(ds.Aufruf())
+        Assert.True(ds.Aufruf())
+        Assert.Equal(1, CInt(Wert("SELECT COUNT(*) FROM Links")))
+        Beende(Haupt)
+    End Sub
+End Class

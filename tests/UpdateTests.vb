@@ -1,0 +1,93 @@
+' Job 11: Updateprüfung und Download gegen den Stellvertreter des Updateservers (stubs/UpdateServer), erreicht über http_proxy.
+Public Class UpdateTests
+    Implements IDisposable
+    Private ReadOnly Ordner As String = NeueUmgebung()
+    Private ReadOnly Setup As String = Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, "StarterSetup.exe")
+    Private Server As Process
+
+    ''' <summary>Startet den Stellvertreter mit einer Kopie von files/ (update.ini mit dieser Version) auf einem freien Port und stellt http_proxy darauf.</summary>
+    Private Sub ServerStarten(version As String)
+        Dim stub = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs/UpdateServer"))
+        Dim dateien = Path.Combine(Ordner, "updateserver")
+        My.Computer.FileSystem.CopyDirectory(Path.Combine(stub, "files"), dateien)
+        Call New Class_Datei().INIWrite(Path.Combine(dateien, "update.ini"), "starter", "version", version)
+        Server = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(stub, "bin/Debug/net48/UpdateServer.exe") & """ """ & dateien & """ 0") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim zeile = Server.StandardOutput.ReadLine() ' listening on 127.0.0.1:PORT
+        Proxy("http://" & zeile.Substring(zeile.LastIndexOf(" "c) + 1))
+    End Sub
+
+    ''' <summary>Die Programmversion aus My.Application.Info (unter dem Testrunner die des Runners) als 8 Ziffern wie in update.ini, die Revision um plus erhöht.</summary>
+    Private Shared Function Version(Optional plus As Integer = 0) As String
+        Dim v = Reflection.Assembly.GetEntryAssembly().GetName().Version
+        Return v.Major.ToString("00") & v.Minor.ToString("00") & v.Build.ToString("00") & (v.Revision + plus).ToString("00")
+    End Function
+
+    Private Shared Sub Proxy(url As String)
+        Environment.SetEnvironmentVariable("http_proxy", url)
+        ' Mono liest http_proxy nur beim ersten Gebrauch des Standard-Proxys; so liest es die Variable neu.
+        Net.WebRequest.DefaultWebProxy = Net.WebRequest.GetSystemWebProxy()
+    End Sub
+
+    ''' <summary>Öffnet Form_Update wie "Auf Update prüfen" in den Einstellungen und bedient es mit der Aktion.</summary>
+    Private Shared Sub UpdateDialog(aktion As Action(Of Form_Update))
+        Antworte(New Action(Of Form)(Sub(f)
+                                         aktion(CType(f, Form_Update))
+                                         f.Close()
+                                     End Sub))
+        Using f As New Form_Update(ProgrammURL, "starter")
+            f.ShowDialog()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Neues_Update_und_neue_Informationen_werden_gemeldet_und_das_Update_heruntergeladen()
+        ServerStarten(Version(1))
+        File.Delete(Setup)
+        Dim meldung = "", angekommen = False, installieren = False
+        UpdateDialog(Sub(f)
+                         f.but_Pruefen.PerformClick()
+                         meldung = f.lbl_Pruefung2.Text
+                         f.but_ZumDownload.PerformClick()
+                         f.Rad_DL_Temp.Checked = True
+                         f.but_DownloadStarten.PerformClick()
+                         angekommen = f.Lbl_DownloadZielPfadDatei.Text = Setup
+                         installieren = f.but_installieren.Visible
+                     End Sub)
+        Assert.Contains("Es liegen neue Informationen vor (" & New Date(2024, 3, 15).ToShortDateString & ").", meldung)
+        Assert.Contains("Ein neues kostenloses Update ist verfügbar. (" & Version(1) & ")", meldung)
+        Assert.True(angekommen)
+        Assert.Equal(File.ReadAllBytes(Path.Combine(Ordner, "updateserver", "StarterSetup.exe")), File.ReadAllBytes(Setup))
+        Assert.True(installieren)
+    End Sub
+
+    <Fact>
+    Public Sub Gleiche_Version_ohne_neue_Informationen_ist_aktuell()
+        ServerStarten(Version())
+        Global.Starter.My.MySettings.Default.InfosgelesenAm = New Date(2024, 3, 15)
+        Dim meldung = ""
+        UpdateDialog(Sub(f)
+                         f.but_Pruefen.PerformClick()
+                         meldung = f.lbl_Pruefung2.Text
+                     End Sub)
+        Assert.Equal("Prüfung abgeschlossen." & vbCrLf & "Dies ist die aktuelle Programmversion.", meldung)
+    End Sub
+
+    <Fact>
+    Public Sub Ohne_Server_meldet_die_erste_Seite_den_Abbruch()
+        Dim frei As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        frei.Start() : Proxy("http://127.0.0.1:" & CType(frei.LocalEndpoint, Net.IPEndPoint).Port) : frei.Stop()
+        Dim meldung = "", seite = -1
+        UpdateDialog(Sub(f)
+                         f.but_Pruefen.PerformClick()
+                         meldung = f.lbl_Pruefung0.Text
+                         seite = f.TabControl1.SelectedIndex
+                     End Sub)
+        Assert.Equal(0, seite)
+        Assert.Contains("Updateprüfung konnte nicht fehlerfrei beendet werden.", meldung)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Server IsNot Nothing AndAlso Not Server.HasExited Then Server.Kill() : Server.WaitForExit()
+        File.Delete(Setup)
+    End Sub
+End Class
