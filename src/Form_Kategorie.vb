@@ -101,7 +101,7 @@ Public Class Form_Kategorie
         Dim cmsg As String
 
 
-        ' Checked once the dialog is visible. On refusal, Hide ends ShowDialog with Result
+        ' Checked once the dialog is visible. On refusal, Close ends ShowDialog with Result
         ' Abbruch, so Ende never runs.
         If Aenderart = eAenderArt.Loeschen Then
             i = 0 : cmsg = ""
@@ -116,7 +116,7 @@ Public Class Form_Kategorie
                 MessageBox.Show(cmsg & vbCrLf & vbCrLf & "Dialog wird beendet.", "Löschen nicht möglich", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 ID = oA.ID
                 Result = eAenderArt.Abbruch
-                Me.Hide()
+                Me.Close()
 
             Else
             End If
@@ -212,7 +212,7 @@ Public Class Form_Kategorie
         oA = Nothing
 
         Result = Aenderart
-        Me.Hide()
+        Me.Close()
     End Sub
 
     '###################################################################################################################
@@ -269,7 +269,7 @@ Public Class Form_Kategorie
     Private Sub But_Abbrechen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles but_Abbrechen.Click
         ' Nothing is written to the database.
         Result = eAenderArt.Abbruch
-        Me.Hide()
+        Me.Close()
     End Sub
     Private Sub Form_Link_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 

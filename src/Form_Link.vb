@@ -1,5 +1,5 @@
 ''' <summary>
-''' Modal dialog for one link. The caller runs Aufruf, which blocks in ShowDialog until Hide, and
+''' Modal dialog for one link. The caller runs Aufruf, which blocks in ShowDialog until Close, and
 ''' then reads Result and ID.
 ''' </summary>
 Public Class Form_Link
@@ -266,7 +266,7 @@ Public Class Form_Link
         End If
 Weiter:
 
-        Process.Start(CType(sender, Button).Tag)
+        Process.Start(txt_Link.Text)
     End Sub
 
     Private Sub but_OK_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
@@ -325,8 +325,8 @@ Weiter:
         If AenderArt = M_Prog.eAenderArt.Neu Then ID = oLi.ID      ' ID der NEUEN Datei für Rücksprung
         oLi = Nothing
 
-        ' Hide ends ShowDialog but keeps the form, so the caller can still read Result and ID.
-        Me.Hide()   ' Fenster Ausblenden: Nicht auf Schließen!
+        ' Close ends ShowDialog and keeps the modal form, so the caller can still read Result and ID.
+        Me.Close()
     End Sub
 
 
@@ -434,7 +434,7 @@ Weiter:
             Handles but_Abbrechen.Click
         '============================================================================
         Result = M_Prog.eAenderArt.Abbruch
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub Form_Link_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) _

@@ -364,7 +364,7 @@ Partial Public Class Form_Main
         ' control must be the container.
         If But_List = True Then
             TabControl1.Visible = False
-            For Each savTP As TabPage In TabControl1.TabPages
+            For Each savTP As TabPage In TabControl1.TabPages.Cast(Of TabPage).ToArray()
                 For Each ctrl As Control In savTP.Controls(0).Controls
                     ctrl.Hide()
                     ctrl.Dispose()
@@ -376,7 +376,7 @@ Partial Public Class Form_Main
             TabControl1.Visible = True
         Else
             TabControl1.Visible = False
-            For Each savTP As TabPage In TabControl1.TabPages
+            For Each savTP As TabPage In TabControl1.TabPages.Cast(Of TabPage).ToArray()
                 For Each ctrl As Control In savTP.Controls
                     ctrl.Hide()
                     ctrl.Dispose()

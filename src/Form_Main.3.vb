@@ -372,7 +372,7 @@ Partial Public Class Form_Main
         Dim Kat_Form As New Form_Kategorie
         ' Both IDs are empty, so the new category is created at root level.
         Kat_Form.Aufruf(eAenderArt.Neu, Guid.Empty, Guid.Empty)
-        If Kat_Form.Result = eAenderArt.Abbruch Then Exit Sub '    beendet die Routine
+        If Kat_Form.Result = eAenderArt.Abbruch Then Kat_Form.Dispose() : Exit Sub '    beendet die Routine
 
         Bez = Kat_Form.txt_Bezeichnung.Text
         SN = Kat_Form.ID
@@ -401,7 +401,7 @@ Partial Public Class Form_Main
         ' child.
         Kat_Form.Aufruf(eAenderArt.Neu, Guid.Empty, CType(aTN.Tag, System.Guid))
 
-        If Kat_Form.Result = eAenderArt.Abbruch Then Exit Sub '    beendet die Routine
+        If Kat_Form.Result = eAenderArt.Abbruch Then Kat_Form.Dispose() : Exit Sub '    beendet die Routine
 
         Bez = Kat_Form.txt_Bezeichnung.Text
         SN = Kat_Form.ID
@@ -440,7 +440,7 @@ Partial Public Class Form_Main
         End If
         Kat_Form.Aufruf(eAenderArt.Neu, Guid.Empty, LastNode)
 
-        If Kat_Form.Result = eAenderArt.Abbruch Then Exit Sub '    beendet die Routine
+        If Kat_Form.Result = eAenderArt.Abbruch Then Kat_Form.Dispose() : Exit Sub '    beendet die Routine
 
         Bez = Kat_Form.txt_Bezeichnung.Text
         SN = Kat_Form.ID
@@ -467,7 +467,7 @@ Partial Public Class Form_Main
         Dim Kat_Form As New Form_Kategorie
         Kat_Form.Aufruf(eAenderArt.Aendern, CType(aTN.Tag, System.Guid), Guid.Empty)
 
-        If Kat_Form.Result = eAenderArt.Abbruch Then Exit Sub '    beendet die Routine
+        If Kat_Form.Result = eAenderArt.Abbruch Then Kat_Form.Dispose() : Exit Sub '    beendet die Routine
 
         Bez = Kat_Form.txt_Bezeichnung.Text
         ' The node text is updated at once, before the tree is reloaded.
@@ -492,7 +492,7 @@ Partial Public Class Form_Main
         Dim Kat_Form As New Form_Kategorie
         Kat_Form.Aufruf(eAenderArt.Loeschen, CType(aTN.Tag, System.Guid), Guid.Empty)
 
-        If Kat_Form.Result = eAenderArt.Abbruch Then Exit Sub '    beendet die Routine
+        If Kat_Form.Result = eAenderArt.Abbruch Then Kat_Form.Dispose() : Exit Sub '    beendet die Routine
 
         ' The node is removed from the tree only after the form confirms the deletion. Cancelling
         ' leaves it in place.
@@ -658,6 +658,7 @@ Partial Public Class Form_Main
         Else
             LinkForm = New Form_Link
             LinkForm.Aufruf(ID_buttonCM, aa, CType(TabControl1.SelectedTab.Tag, System.Guid), lfdNrLink)
+            LinkForm.Dispose()
 
             If LinkForm.Result = eAenderArt.Abbruch Then
 

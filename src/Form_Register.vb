@@ -90,7 +90,7 @@ Public Class Form_Register
 
         'Fenster aufrufen
         Start = False   'Flag für Inhalt geändert wird beim Laden gesetzt
-        ' ShowDialog blocks until Ende or Abbrechen hides the form. Result and Get_ID are meant to
+        ' ShowDialog blocks until Ende or Abbrechen closes the form. Result and Get_ID are meant to
         ' be read after that.
         ShowDialog()
     End Sub
@@ -240,7 +240,7 @@ Public Class Form_Register
         ' Get_ID reports the ID held by oRG after saving.
         ID = oRG.ID
 
-        Me.Hide()
+        Me.Close()
 
     End Sub
 
@@ -279,7 +279,7 @@ Public Class Form_Register
 
     Private Sub But_Abbrechen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles but_Abbrechen.Click
         Result = M_Prog.eAenderArt.Abbruch
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub Form_Link_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing

@@ -52,8 +52,8 @@ Public Module TestHilfe
 
     ''' <summary>Startet das Programm wie My.MyApplication: Hauptfenster aus My.Forms, zeigen, bis Shown gelaufen ist.</summary>
     Public Function Starte() As Form_Main
-        Dim f = Global.Starter.My.MyProject.Forms.Form_Main
         Uhr.Start()
+        Dim f = Global.Starter.My.MyProject.Forms.Form_Main
         f.Show()
         Warte(Function() f.IsDisposed OrElse f.TreeView1.Nodes.Count > 0, 1500)
         Return f
