@@ -117,11 +117,11 @@ Public Class StartTests
         Dim exeOrdner = Path.Combine(Environment.GetEnvironmentVariable("XDG_CONFIG_HOME"), "Softwarehaus", "Starter")
         Directory.CreateDirectory(exeOrdner)
         TestzeitAbgelaufen(exeOrdner)
-        Dim eigene = Xdotool("search --name ""^ELRADOR Starter$""")     ' Fenster dieses Testprozesses
+        Dim eigene = Xdotool("search --name ""^" & M_Prog.Programmbezeichnung & "$""")     ' Fenster dieses Testprozesses
         Using p = Process.Start(New ProcessStartInfo("mono", "Starter.exe") With {.UseShellExecute = False, .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory})
             Dim fenster As String = Nothing
             Warte(Function()
-                      fenster = Xdotool("search --onlyvisible --name ""^ELRADOR Starter$""").Except(eigene).FirstOrDefault()
+                      fenster = Xdotool("search --onlyvisible --name ""^" & M_Prog.Programmbezeichnung & "$""").Except(eigene).FirstOrDefault()
                       Return fenster IsNot Nothing OrElse p.HasExited
                   End Function, 20000)
             Assert.NotNull(fenster)

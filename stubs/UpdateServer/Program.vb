@@ -2,10 +2,6 @@
 ' Aufruf: mono UpdateServer.exe <Ordner> <Port>   (Port 0 = freien Port wählen)
 ' Liefert die Datei des Ordners, die wie das letzte Segment des angefragten URL-Pfads heißt, sonst 404.
 ' Meldet "listening on 127.0.0.1:PORT" und läuft, bis der Prozess beendet wird.
-Imports System.IO
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Text
 
 Module Program
 
