@@ -61,27 +61,66 @@ Public Class DatenbankpflegeTests
         Beende(Haupt)
     End Sub
 
+    ''' <summary>Starter.exe als eigener Prozess wie ./start.sh, bedient mit xdotool: nach dem Wiederherstellen
+    ''' endet er, und ein neuer Starter (nicht an den alten übergeben) kommt mit den wiederhergestellten Daten hoch.</summary>
     <Fact>
-    Public Sub Wiederherstellen_aus_Zip_ersetzt_Datenbank_fragt_einmal_und_startet_neu()
+    Public Sub Wiederherstellen_aus_Zip_ersetzt_Datenbank_und_startet_das_Programm_neu()
         NeuerLink("a", 0)
         Dim zip As String = Nothing
         Call New Class_ZipSev().DatensicherungInZipDatei(1, Ordner, False, False, zip, False)
         NeuerLink("b", 1)
-        ' Application.Restart schließt unter Mono alle Fenster (Application.Exit) und startet "mono" mit den Argumenten
-        ' dieses Prozesses, hier also den Testlauf: im Test startet statt mono /bin/true.
-        GetType(Form).Assembly.GetType("System.MonoToolsLocator").GetField("Mono").SetValue(Nothing, "/bin/true")
-        ImDialog(Function(e) e.But_DBImport, Datei(zip), "OK", "OK")
-        Warte(Function() Haupt.IsDisposed)
-        Assert.True(Haupt.IsDisposed)
-        Assert.Single(Meldungen, Function(m) m.StartsWith("Datenbank wiederherstellen: Die Datenbank wurde wiederhergestellt"))
-        Assert.Contains(Meldungen, Function(m) m.Contains("wird jetzt neu gestartet"))
-        Assert.Equal("a", Wert("SELECT txt_Text FROM Links"))
-
-        Antworte(New Action(Of Form)(Sub(f) CType(f, Form_ProgStart_Testversion).but_OK.PerformClick()))
-        Dim neu = Starte()
-        Assert.Equal("Kat", neu.TreeView1.Nodes(0).Text)
-        Beende(neu)
+        Beende(Haupt)
+        Dim exe = ExeOrdner()
+        File.Copy(M_Prog.oDB.Get_DBPfadDatei, Path.Combine(exe, "starter.mdb"))
+        File.Copy(zip, Path.Combine(exe, Path.GetFileName(zip)))          ' der Dateidialog zeigt diesen Ordner
+        Dim hinweis = "^" & M_Prog.Programmbezeichnung & "$"
+        Dim eigene = Xdotool("search --name .")
+        Try
+            Using alt = StarteExe()
+                Dim ersterHinweis = Fenster(hinweis, eigene)
+                Xdotool("key --window " & ersterHinweis & " Return")
+                ' "Einstellungen" steht rechts im unteren Werkzeugstreifen des Hauptfensters (nur ein Bild, kein eigenes Fenster)
+                Dim g = Xdotool("getwindowgeometry --shell " & Fenster("^ Starter$", eigene)).ToDictionary(Function(z) z.Split("="c)(0), Function(z) CInt(z.Split("="c)(1)))
+                Xdotool("mousemove " & (g("X") + g("WIDTH") - 14) & " " & (g("Y") + g("HEIGHT") - 12) & " click 1")
+                Xdotool("key --window " & Fenster("^Einstellungen$", eigene) & " ctrl+Tab")     ' Reiter "Datenbank"
+                Klicke(Fenster("^gesicherte oder exportierte", eigene))
+                Dim wahl = Fenster("^Datensicherung wählen$", eigene)
+                Xdotool("windowfocus " & wahl)
+                Xdotool("type " & Path.GetFileName(zip))
+                Klicke(Fenster("^Open$", eigene))
+                Dim ok = Fenster("^OK$", eigene)                         ' "Die Datenbank wurde wiederhergestellt"
+                Klicke(ok)
+                Klicke(Fenster("^OK$", eigene.Concat({ok}).ToArray()))   ' "wird jetzt neu gestartet"
+                Assert.True(alt.WaitForExit(10000), "der alte Starter läuft weiter")
+            End Using
+            Dim neu = Fenster(hinweis, eigene)
+            Assert.NotNull(neu)                                         ' sonst hat der neue an den alten übergeben
+            Xdotool("key --window " & neu & " Return")
+            Assert.NotNull(Fenster("^ Starter$", eigene))
+            Assert.Single(StarterProzesse())
+            Dim db As New DB.Class_DB_Access
+            db.Init("starter.mdb", exe, "")
+            Assert.Equal("a", DB_Scalar("SELECT txt_Text FROM Links", db.Conn))
+        Finally
+            For Each p In StarterProzesse() : p.Kill() : p.WaitForExit() : Next
+        End Try
     End Sub
+
+    ''' <summary>Klickt mit der Maus in das Fenster (einen Knopf).</summary>
+    Private Shared Sub Klicke(fenster As String)
+        Xdotool("mousemove --window " & fenster & " 5 5 click 1")
+    End Sub
+
+    ''' <summary>Die laufenden Prozesse von Starter.exe (mono mit Starter.exe in der Befehlszeile).</summary>
+    Private Shared Function StarterProzesse() As Process()
+        Return Process.GetProcesses().Where(Function(p)
+                                                Try
+                                                    Return File.ReadAllText("/proc/" & p.Id & "/cmdline").Contains("Starter.exe")
+                                                Catch
+                                                    Return False
+                                                End Try
+                                            End Function).ToArray()
+    End Function
 
     <Fact>
     Public Sub Komprimieren_verkleinert_Datei_an_Ort_und_Stelle()

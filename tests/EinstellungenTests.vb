@@ -141,14 +141,10 @@ Public Class EinstellungenTests
         File.WriteAllText(Path.Combine(Ordner, "starter.ini"), "[Pfade]" & vbCrLf & "DBPfad=" & anderswo & vbCrLf)
         Start()
         Assert.True(File.Exists(Path.Combine(anderswo, "starter.mdb")))
-        ' Application.Restart beendet alle Fenster und startet die Kommandozeile dieses Prozesses neu (hier den Testlauf): der neue mono zeigt nur seine Version.
-        Dim alt = Environment.GetEnvironmentVariable("MONO_ENV_OPTIONS")
-        Environment.SetEnvironmentVariable("MONO_ENV_OPTIONS", "--version")
-        Try
-            Einstellungen(Sub(e) Klicke(e, e.but_PfadLoeschen), "Yes")
-        Finally
-            Environment.SetEnvironmentVariable("MONO_ENV_OPTIONS", alt)
-        End Try
+        ' Das Programm endet; neu gestartet wird beim Shutdown von My.Application, den nur Starter.exe auslöst
+        ' (geprüft im Test der Wiederherstellung).
+        Einstellungen(Sub(e) Klicke(e, e.but_PfadLoeschen), "Yes")
+        Warte(Function() Haupt.IsDisposed)
         Assert.Contains("DBPfad=" & Ordner, Ini().Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries))
         Assert.Contains(Meldungen, Function(m) m.Contains("Lokalen Standard-Datenbankpfad setzen?"))
         Assert.Contains(Meldungen, Function(m) m.Contains("Das Programm wird jetzt neu gestartet."))

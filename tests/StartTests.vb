@@ -156,13 +156,4 @@ Public Class StartTests
     Private Sub TestzeitAbgelaufen(ordner As String)
         File.WriteAllLines(Path.Combine(ordner, "sevlock.dat"), Enumerable.Range(1, 10).Select(Function(i) Today.AddDays(-i).ToString("yyyy-MM-dd")))
     End Sub
-
-    ''' <summary>Die Zeilen, die xdotool ausgibt (bei search die Fenster-IDs).</summary>
-    Private Function Xdotool(args As String) As String()
-        Using x = Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
-            Dim s = x.StandardOutput.ReadToEnd()
-            x.WaitForExit()
-            Return s.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
-        End Using
-    End Function
 End Class

@@ -59,6 +59,35 @@ Public Module TestHilfe
         Return f
     End Function
 
+    ''' <summary>Die Zeilen, die xdotool ausgibt (bei search die Fenster-IDs).</summary>
+    Public Function Xdotool(args As String) As String()
+        Using x = Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+            Dim s = x.StandardOutput.ReadToEnd()
+            x.WaitForExit()
+            Return s.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        End Using
+    End Function
+
+    ''' <summary>Wartet auf ein sichtbares Fenster, dessen Name auf das Muster passt und das nicht in ohne steht; gibt seine ID oder Nothing.</summary>
+    Public Function Fenster(muster As String, ParamArray ohne() As String) As String
+        Dim f As String = Nothing
+        Warte(Function()
+                  f = Xdotool("search --onlyvisible --name """ & muster & """").Except(ohne).FirstOrDefault()
+                  Return f IsNot Nothing
+              End Function, 20000)
+        Return f
+    End Function
+
+    ''' <summary>Der Datenordner von Starter.exe als eigenem Prozess: Firma\Produkt (im Testlauf gibt My.Application die des Runners).</summary>
+    Public Function ExeOrdner() As String
+        Return Directory.CreateDirectory(Path.Combine(Environment.GetEnvironmentVariable("XDG_CONFIG_HOME"), "Softwarehaus", "Starter")).FullName
+    End Function
+
+    ''' <summary>Startet Starter.exe als eigenen Prozess wie ./start.sh, für Wege, die das Programm beenden (End, Neustart).</summary>
+    Public Function StarteExe() As Process
+        Return Process.Start(New ProcessStartInfo("mono", "Starter.exe") With {.UseShellExecute = False, .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory})
+    End Function
+
     Public Sub Beende(f As Form_Main)
         Uhr.Start()
         If Not f.IsDisposed Then f.Close()
