@@ -51,8 +51,16 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub Datenbank_Version_1_wird_beim_Start_auf_4_gebracht()
-        Dim c = Vorlage().Conn
+    Public Sub Datenbank_Version_1_mit_Daten_wird_beim_Start_auf_4_gebracht()
+        ' Kategorie, Register und Link mit den Klassen des Programms, dann die Spalten weg, die Version 1 nicht hat
+        M_Prog.oDB = Vorlage()
+        Dim b As New cBaum With {.Bezeichnung = "Kat", .lfdNr = 0}
+        b.DatenSpeichernInDB(M_Prog.eAenderArt.Neu)
+        Dim r As New cRegister With {.idBaum = b.ID, .Bezeichnung = "Reg", .lfdNr = 0}
+        r.DatenSpeichernInDB(M_Prog.eAenderArt.Neu)
+        Call New cLinks With {.Text = "Link", .UrlPfad = "http://link.example", .idRegister = r.ID, .lfdNr = 0}.DatenSpeichernInDB(M_Prog.eAenderArt.Neu)
+        Dim c = M_Prog.oDB.Conn
+        M_Prog.oDB = New DB.Class_DB_Access
         For Each s In "txt_Bemerkung lon_Aufrufe jn__gesperrt jn__pos_groesse lon_X lon_Y lon_breite lon_hoehe lon_processID txt_S1 txt_S2".Split(" "c)
             db_ExecuteNonQuery("ALTER TABLE Links DROP " & s, c)
         Next
@@ -76,6 +84,9 @@ Public Class StartTests
             Assert.True(Spalten(s.Split("."c)(0)).Contains(s.Split("."c)(1)), s)
         Next
         Assert.Equal(Ordner, New Class_Datei().INIRead(Path.Combine(Ordner, "starter.ini"), "Pfade", "DBPfad", ""))
+        Assert.Equal("Kat", haupt.TreeView1.Nodes(0).Text)
+        Assert.Equal("Reg", haupt.TabControl1.TabPages(0).Text)
+        Assert.Equal("Link", haupt.TabControl1.TabPages(0).Controls(0).Controls(0).Text)
         Beende(haupt)
     End Sub
 

@@ -249,6 +249,7 @@ Namespace Global.System.Data.OleDb
     '  DELETE * FROM -> DELETE FROM;  SELECT [DISTINCT] TOP n … -> SELECT [DISTINCT] … LIMIT n
     '  ? und @name -> @p0, @p1, … (Bindung nach Position)
     '  a+b zweier Spalten/Parameter -> jet_plus(a, b) (Texte verketten, Zahlen addieren, Null bleibt Null)
+    '  ADD spalte BIT -> … BIT DEFAULT 0 (ein Ja/Nein-Feld ist nie Null: bestehende Zeilen lesen Nein)
     Friend NotInheritable Class JetSql
         Private Const Opt As Global.System.Text.RegularExpressions.RegexOptions = Global.System.Text.RegularExpressions.RegexOptions.IgnoreCase
         Private Const Operand As String = "(?:@?[A-Za-z_]\w*|\[[^\]]*\])(?:\.(?:[A-Za-z_]\w*|\[[^\]]*\]))?"
@@ -257,6 +258,7 @@ Namespace Global.System.Data.OleDb
         Private Shared ReadOnly rxDelete As New Global.System.Text.RegularExpressions.Regex("\bDELETE\s+\*\s*FROM\b", Opt)
         Private Shared ReadOnly rxTop As New Global.System.Text.RegularExpressions.Regex("^(\s*SELECT\s+(?:DISTINCT\s+)?)TOP\s+(\d+)\s+", Opt)
         Private Shared ReadOnly rxParam As New Global.System.Text.RegularExpressions.Regex("\?|@\w+")
+        Private Shared ReadOnly rxBit As New Global.System.Text.RegularExpressions.Regex("\bADD\s+(?:COLUMN\s+)?(?:\w+|\[[^\]]*\])\s+BIT\b", Opt)
         Private Shared ReadOnly rxPlus As New Global.System.Text.RegularExpressions.Regex("(?<![\w.\]@])(" & Operand & ")\s*\+\s*(" & Operand & ")(?![\w.(\[])")
 
         Friend Shared Function Uebersetzen(sql As String) As String
@@ -273,6 +275,7 @@ Namespace Global.System.Data.OleDb
                     End If
                 End If
                 s = rxDelete.Replace(s, "DELETE FROM")
+                s = rxBit.Replace(s, "$0 DEFAULT 0")
                 s = rxParam.Replace(s, Function(m)
                                            nr += 1
                                            Return "@p" & (nr - 1)
