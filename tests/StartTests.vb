@@ -124,22 +124,31 @@ Public Class StartTests
     ''' <summary>Starter.exe als eigener Prozess, denn End beendet ihn; der Hinweis wird mit xdotool beantwortet.</summary>
     <Fact>
     Public Sub Abgelaufene_Testzeit_beendet_das_Programm_ohne_Hauptfenster()
-        ' Starter.exe legt seine Daten unter Firma\Produkt ab (im Testlauf gibt My.Application die des Runners)
-        Dim exeOrdner = Path.Combine(Environment.GetEnvironmentVariable("XDG_CONFIG_HOME"), "Softwarehaus", "Starter")
-        Directory.CreateDirectory(exeOrdner)
-        TestzeitAbgelaufen(exeOrdner)
+        Dim exe = ExeOrdner()
+        TestzeitAbgelaufen(exe)
         Dim eigene = Xdotool("search --name ""^" & M_Prog.Programmbezeichnung & "$""")     ' Fenster dieses Testprozesses
-        Using p = Process.Start(New ProcessStartInfo("mono", "Starter.exe") With {.UseShellExecute = False, .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory})
-            Dim fenster As String = Nothing
-            Warte(Function()
-                      fenster = Xdotool("search --onlyvisible --name ""^" & M_Prog.Programmbezeichnung & "$""").Except(eigene).FirstOrDefault()
-                      Return fenster IsNot Nothing OrElse p.HasExited
-                  End Function, 20000)
-            Assert.NotNull(fenster)
-            Xdotool("key --window " & fenster & " Return")
+        Using p = StarteExe()
+            Dim hinweis = Fenster("^" & M_Prog.Programmbezeichnung & "$", eigene)
+            Assert.NotNull(hinweis)
+            Xdotool("key --window " & hinweis & " Return")
             Assert.True(p.WaitForExit(10000))
         End Using
-        Assert.False(File.Exists(Path.Combine(exeOrdner, "starter.mdb")))
+        Assert.False(File.Exists(Path.Combine(exe, "starter.mdb")))
+    End Sub
+
+    <Fact>
+    Public Sub Zurueckgestelltes_Systemdatum_beendet_das_Programm_und_zaehlt_nicht()
+        Dim exe = ExeOrdner()
+        Dim tage = Path.Combine(exe, "sevlock.dat")
+        File.WriteAllLines(tage, {Today.AddDays(1).ToString("yyyy-MM-dd")})
+        Using p = StarteExe()
+            Dim meldung = Fenster("^Fehlerhinweis$")
+            Assert.NotNull(meldung)
+            Xdotool("key --window " & meldung & " Return")
+            Assert.True(p.WaitForExit(10000))
+        End Using
+        Assert.False(File.Exists(Path.Combine(exe, "starter.mdb")))
+        Assert.Single(File.ReadAllLines(tage))
     End Sub
 
     ''' <summary>Die Vorlage als starter.mdb im Benutzerordner, geöffnet mit eigener Class_DB_Access.</summary>

@@ -39,9 +39,14 @@ Public Module Lizenz
         Return ""
     End Function
 
-    ' zählt den heutigen Tag als Testtag
+    ' zählt den heutigen Tag als Testtag; liegt heute vor einem schon gezählten Tag, wurde das
+    ' Systemdatum zurückgestellt: Fehler 7, nichts wird gezählt
     Public Function sevLock_StartUp(ByVal ProgNr As String) As Boolean
         Dim Heute As String = Today.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture)
+        If Tage.Exists(Function(Tag) String.CompareOrdinal(Tag, Heute) > 0) Then
+            _LastErrorCode = 7
+            Return False
+        End If
         If Not Tage.Contains(Heute) Then
             System.IO.File.AppendAllText(TageDatei, Heute & Environment.NewLine)
         End If
