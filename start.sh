@@ -3,7 +3,7 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 dotnet build src/Starter.vbproj -nologo -v q
-# Mono-Registry: den Run-Schlüssel anlegen, den Windows immer hat (GAPS §1).
-mkdir -p "$HOME/.mono/registry/CurrentUser/software/microsoft/windows/currentversion/run"
-export PATH="$PWD/stubs/bin:$PATH" MONO_IOMAP=all
+# Mono-Registry: den Run-Schlüssel anlegen, und den Desktop-Ordner: beide hat Windows immer.
+mkdir -p "$HOME/.mono/registry/CurrentUser/software/microsoft/windows/currentversion/run" "$HOME/Desktop"
+export PATH="$PWD/stubs/bin:$PATH"
 exec mono src/bin/Debug/net48/Starter.exe "$@"

@@ -1,8 +1,8 @@
-' Job 11: Updateprüfung und Download gegen den Stellvertreter des Updateservers (stubs/UpdateServer), erreicht über http_proxy.
+' Updateprüfung und Download gegen den Stellvertreter des Updateservers (stubs/UpdateServer), erreicht über http_proxy.
 Public Class UpdateTests
     Implements IDisposable
     Private ReadOnly Ordner As String = NeueUmgebung()
-    Private ReadOnly Setup As String = Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, "StarterSetup.exe")
+    Private ReadOnly Setup As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "Desktop", "StarterSetup.exe")
     Private Server As Process
 
     ''' <summary>Startet den Stellvertreter mit einer Kopie von files/ (update.ini mit dieser Version) auf einem freien Port und stellt http_proxy darauf.</summary>
@@ -28,19 +28,24 @@ Public Class UpdateTests
         Net.WebRequest.DefaultWebProxy = Net.WebRequest.GetSystemWebProxy()
     End Sub
 
-    ''' <summary>Öffnet Form_Update wie "Auf Update prüfen" in den Einstellungen und bedient es mit der Aktion.</summary>
+    ''' <summary>Startet das Programm, öffnet die Einstellungen über den Knopf des Hauptfensters, darin "Auf Update prüfen", und bedient Form_Update mit der Aktion.</summary>
     Private Shared Sub UpdateDialog(aktion As Action(Of Form_Update))
-        Antworte(New Action(Of Form)(Sub(f)
+        Antworte(New Action(Of Form)(Sub(f) CType(f, Form_ProgStart_Testversion).but_OK.PerformClick()))
+        Dim haupt = Starte()
+        Antworte(New Action(Of Form)(Sub(f) f.BeginInvoke(New MethodInvoker(Sub()
+                                                                                 CType(f, Form_Einstellungen).Button2.PerformClick()
+                                                                                 CType(f, Form_Einstellungen).but_schliessen.PerformClick()
+                                                                             End Sub))),
+                 New Action(Of Form)(Sub(f)
                                          aktion(CType(f, Form_Update))
                                          f.Close()
                                      End Sub))
-        Using f As New Form_Update(ProgrammURL, "starter")
-            f.ShowDialog()
-        End Using
+        haupt.TSBut_Einstellungen.PerformClick()
+        Beende(haupt)
     End Sub
 
     <Fact>
-    Public Sub Neues_Update_und_neue_Informationen_werden_gemeldet_und_das_Update_heruntergeladen()
+    Public Sub Neues_Update_und_neue_Informationen_werden_gemeldet_und_das_Update_auf_den_Desktop_geladen()
         ServerStarten(Version(1))
         File.Delete(Setup)
         Dim meldung = "", angekommen = False, installieren = False
@@ -48,7 +53,6 @@ Public Class UpdateTests
                          f.but_Pruefen.PerformClick()
                          meldung = f.lbl_Pruefung2.Text
                          f.but_ZumDownload.PerformClick()
-                         f.Rad_DL_Temp.Checked = True
                          f.but_DownloadStarten.PerformClick()
                          angekommen = f.Lbl_DownloadZielPfadDatei.Text = Setup
                          installieren = f.but_installieren.Visible
