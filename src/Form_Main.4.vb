@@ -7,7 +7,6 @@ Partial Public Class Form_Main
         Try
             Dim fR As New Form_Register
             fR.Aufruf(TabControl1.SelectedTab.Tag, SelNode(), eAenderArt.Aendern)
-            fR.Dispose()
             ' Every result except cancel reloads the tabs so that a renamed tab shows its new
             ' text.
             If fR.Result <> eAenderArt.Abbruch Then
@@ -101,8 +100,9 @@ Partial Public Class Form_Main
     Private Sub ListView_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
 
         Try
-            ' Sub-item 1 holds the target; OeffneLink starts and counts it like a button click.
-            OeffneLink(CType(sender, ListView).SelectedItems(0).SubItems(1).Text.ToString)
+            ' Sub-item 1 holds the target that is started. A failure shows the message together
+            ' with that target.
+            Process.Start(CType(sender, ListView).SelectedItems(0).SubItems(1).Text.ToString)
         Catch ex As Exception
             MessageBox.Show(ex.Message & vbCrLf & vbCrLf & CType(sender, ListView).SelectedItems(0).SubItems(1).Text.ToString, "Fehler")
         End Try
