@@ -17,8 +17,9 @@ Public Class Class_Lizenz
         Return "<VERIFY_KEY>"
     End Function
 
-    ' Testtage: Länge der Testzeit (sevLock prüft gegen M_Prog.iTestTage)
-    Public Sub BerechtigungPruefenBeiProgStart(ByVal Testtage As Integer)
+    ' Modus: Art der Prüfung, einer der Modi 1–10, die der Aufrufer (Form_Main) aufzählt; hier wird
+    ' keiner davon unterschieden. Die Länge der Testzeit ist M_Prog.iTestTage.
+    Public Sub BerechtigungPruefenBeiProgStart(ByVal Modus As Integer)
         Dim err As String = ""
         Lizenz.sevLock_Init(_ProgrammBezeichnung, err, GetLicKey)
 

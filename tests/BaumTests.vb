@@ -1,10 +1,10 @@
-' Job 3, 4 und 5: Kategorien, Register und Links anlegen, ändern, löschen und verschieben, über die
+' Kategorien, Register und Links anlegen, ändern, löschen und verschieben, über die
 ' Knöpfe und Kontextmenüs des Hauptfensters und die echten Dialoge; dazu laufende Nummern und Schutz.
 Public Class BaumTests
     Private ReadOnly Ordner As String = NeueUmgebung()
 
     <Fact>
-    Public Sub Job3_Kategorien_anlegen_aendern_loeschen_verschieben()
+    Public Sub Kategorien_anlegen_aendern_loeschen_verschieben()
         Dim h = Hauptfenster()
         Antworte(Kategorie("A"))
         h.TSB_NeuBaumEintrag.PerformClick()
@@ -74,7 +74,7 @@ Public Class BaumTests
     End Sub
 
     <Fact>
-    Public Sub Job4_Register_anlegen_aendern_loeschen_verschieben()
+    Public Sub Register_anlegen_aendern_loeschen_verschieben()
         Dim h = Hauptfenster()
         h.TS_NeuRegister.PerformClick()
         Assert.Equal({": Bitte zuerst eine Kategorie markieren"}, Meldungen)
@@ -121,7 +121,7 @@ Public Class BaumTests
     End Sub
 
     <Fact>
-    Public Sub Job5_Links_anlegen_aendern_loeschen_ansehen_verschieben()
+    Public Sub Links_anlegen_aendern_loeschen_ansehen_verschieben()
         Dim h = Hauptfenster()
         Dim k As New cBaum With {.Bezeichnung = "K", .lfdNr = 0}
         k.DatenSpeichernInDB(M_Prog.eAenderArt.Neu)

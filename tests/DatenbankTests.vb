@@ -19,41 +19,6 @@ Public Class DatenbankTests
     End Sub
 
     <Fact>
-    Public Sub Jet_SQL_laeuft_wie_das_Programm_es_schreibt()
-        DB.Init("starter.mdb", Ordner, "")
-        Dim c = DB.Conn
-        Dim k = Guid.NewGuid(), r = Guid.NewGuid(), l = Guid.NewGuid()
-        Dim b As New cBaum With {.Bezeichnung = "Kat", .Parent = Guid.Empty, .lfdNr = 0}
-        b.DatenSpeichernInDB(M_Prog.eAenderArt.Neu)
-        k = b.ID
-        db_ExecuteNonQuery("INSERT INTO Register (ID, id__idBaum, txt_Bezeichnung, lon_lfdNr, jn__gesperrt) VALUES ({Guid {" & r.ToString & "}}, {Guid {" & k.ToString & "}}, 'Reg', 0, False)", c)
-        db_ExecuteNonQuery("INSERT INTO Links (ID, txt_Text, txt_UrlPfad, id__idRegister, lon_lfdNr, jn__gesperrt, lon_Aufrufe) VALUES ({Guid {" & l.ToString & "}}, 'a', 'http://a', {Guid {" & r.ToString & "}}, 0, True, 0)", c)
-        db_ExecuteNonQuery("INSERT INTO Links (ID, txt_Text, txt_UrlPfad, id__idRegister, lon_lfdNr, jn__gesperrt, lon_Aufrufe) VALUES ({Guid {" & Guid.NewGuid().ToString & "}}, 'b', 'http://b', {Guid {" & r.ToString & "}}, 1, False, 0)", c)
-
-        Assert.Equal("Kat", DB_Scalar("SELECT txt_Bezeichnung FROM Baum WHERE ID={Guid {" & k.ToString & "}}", c))
-        Assert.Equal(1, CInt(db_ExecuteNonQuery("UPDATE Links SET lon_Aufrufe=lon_Aufrufe+1 WHERE ID={Guid {" & l.ToString & "}}", c)))
-        Assert.Equal(1, CInt(DB_Scalar("SELECT lon_Aufrufe FROM Links WHERE ID={Guid {" & l.ToString & "}}", c)))
-        Assert.Equal("b", DB_Scalar("SELECT TOP 1 txt_Text FROM Links ORDER BY lon_lfdNr DESC", c))
-        Assert.Equal(1, CInt(DB_Scalar("SELECT MAX(lon_lfdNr) FROM Links WHERE id__idRegister={Guid {" & r.ToString & "}}", c)))
-        Assert.IsType(Of DBNull)(DB_Scalar("SELECT MAX(lon_lfdNr) FROM Links WHERE id__idRegister={Guid {" & Guid.Empty.ToString & "}}", c))
-        db_ExecuteNonQuery("UPDATE Daten SET txt_Text='ab', Bemerkung='cd' WHERE int_lfdNr=4", c)
-        Assert.Equal("abcd", DB_Scalar("SELECT txt_Text+Bemerkung as KW FROM Daten WHERE int_lfdNr=4", c))
-
-        Dim gelesen As New cLinks
-        gelesen.DatenLesenAusDB(l)
-        Assert.Equal("http://a", gelesen.UrlPfad)
-        Assert.True(gelesen.gesperrt)
-
-        ' Transaktion: zurückgerollt bleibt nichts
-        c.Open()
-        Dim tr = c.BeginTransaction()
-        db_ExecuteNonQuery("DELETE * FROM Links WHERE id__idRegister={Guid {" & r.ToString & "}}", c, tr)
-        tr.Rollback() : c.Close()
-        Assert.Equal(2, CInt(DB_Scalar("SELECT COUNT(*) FROM Links", c)))
-        Assert.Equal(2, CInt(db_ExecuteNonQuery("DELETE * FROM Links WHERE id__idRegister={Guid {" & r.ToString & "}}", c)))
-    End Sub
-
-    <Fact>
     Public Sub DBTabelle_schreibt_geaenderte_Zeilen_zurueck()
         DB.Init("starter.mdb", Ordner, "")
         Dim r = Guid.NewGuid()

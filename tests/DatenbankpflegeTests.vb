@@ -1,4 +1,4 @@
-' Job 10: Datenbankpflege im Reiter "Datenbank" der Einstellungen: sichern, wiederherstellen, komprimieren, SQL-Datei, neu nummerieren.
+' Datenbankpflege im Reiter "Datenbank" der Einstellungen: sichern, wiederherstellen, komprimieren, SQL-Datei, neu nummerieren.
 Public Class DatenbankpflegeTests
     Private ReadOnly Ordner As String = NeueUmgebung()
     Private ReadOnly Haupt As Form_Main

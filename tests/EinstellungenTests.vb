@@ -1,4 +1,4 @@
-' Job 9: die Einstellungen (Form_Einstellungen über den Knopf des Hauptfensters): Startposition, Baum, Autostart, Vordergrund, Knopfgröße, Datenbankpfad.
+' Die Einstellungen (Form_Einstellungen über den Knopf des Hauptfensters): Startposition, Baum, Autostart, Vordergrund, Knopfgröße, Datenbankpfad.
 Public Class EinstellungenTests
     Implements IDisposable
     Private ReadOnly Ordner As String = NeueUmgebung()

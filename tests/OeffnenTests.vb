@@ -1,4 +1,4 @@
-' Job 6, 7, 12 und 13: Links öffnen, Fensterpositionen, Links-Tabelle und die Fensterknöpfe des Hauptfensters.
+' Links öffnen, Fensterpositionen, Links-Tabelle und die Fensterknöpfe des Hauptfensters.
 ' Ein ausführbares Skript im Testordner steht für ein Programm; es schreibt seine PID, seinen Namen und seine
 ' Argumente in aufrufe.txt. Der Explorer-Ersatz (stubs/bin) schreibt seine Argumente in EXPLORER_PROTOKOLL.
 Public Class OeffnenTests

@@ -1,4 +1,4 @@
-' Job 8: der Schutz. Gesperrte Kategorien, Register und Links bleiben verborgen, bis Form_PWG das Kennwort aus Daten Zeile 4 annimmt.
+' Der Schutz. Gesperrte Kategorien, Register und Links bleiben verborgen, bis Form_PWG das Kennwort aus Daten Zeile 4 annimmt.
 Public Class SchutzTests
     Implements IDisposable
     Private ReadOnly Ordner As String = NeueUmgebung()

@@ -1,4 +1,4 @@
-' Job 1 und 2: der Programmstart mit Testhinweis, Vorlage-Datenbank, Testbenutzer, Kennwort und Update der Datenbank.
+' Der Programmstart mit Testhinweis, Vorlage-Datenbank, Testbenutzer, Kennwort und Update der Datenbank.
 Public Class StartTests
     Private ReadOnly Ordner As String = NeueUmgebung()
     ''' <summary>Schließt den Testhinweis (vor weiteren Antworten für Dialoge).</summary>

@@ -7,7 +7,8 @@ Namespace Global.JRO
             Dim ziel As String = System.Data.OleDb.OleDbConnection.Wert(Destconnection, "Data Source")
             Using quelle As New System.Data.OleDb.OleDbConnection(SourceConnection)
                 quelle.Open()
-                Using cmd As New System.Data.OleDb.OleDbCommand("VACUUM INTO '" & ziel.Replace("'", "''") & "'", quelle)
+                Using cmd As New System.Data.OleDb.OleDbCommand("VACUUM INTO ?", quelle)
+                    cmd.Parameters.AddWithValue("ziel", ziel)
                     cmd.ExecuteNonQuery()
                 End Using
             End Using
