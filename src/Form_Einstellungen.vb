@@ -197,11 +197,15 @@ Public Class Form_Einstellungen
         MessageBox.Show(("Der Pfad zur Datenbank wurde geändert von " & vbNewLine &
                    altPfad.ToString & vbNewLine & "zu:" & vbNewLine & neuPfad.ToString), "Datenbankpfad ändern", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Dim q1 = MessageBox.Show("Das Programm wird jetzt neu gestartet.", "Ändern des Datenbank-Pfades")
-        ' Restarts the whole application once it has shut down, so that the new instance does not
-        ' hand over to this one. Exit runs in the main window's loop after this dialog has closed.
+        NeuStarten()
+
+    End Sub
+
+    ' Restarts the whole application once it has shut down, so that the new instance does not
+    ' hand over to this one. Exit runs in the main window's loop after this dialog has closed.
+    Private Sub NeuStarten()
         AddHandler My.Application.Shutdown, AddressOf Application.Restart
         Me.Close() : My.Forms.Form_Main.BeginInvoke(New MethodInvoker(AddressOf Application.Exit))
-
     End Sub
 
     Private Function Rechte_Pruefen() As Boolean
@@ -240,8 +244,7 @@ Public Class Form_Einstellungen
             frmDS.Dispose()
 
             MessageBox.Show("Das Programm wird jetzt neu gestartet")
-            AddHandler My.Application.Shutdown, AddressOf Application.Restart
-            Me.Close() : My.Forms.Form_Main.BeginInvoke(New MethodInvoker(AddressOf Application.Exit))
+            NeuStarten()
         Else
             frmDS.Close()
             frmDS.Dispose()
