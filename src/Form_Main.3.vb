@@ -658,6 +658,7 @@ Partial Public Class Form_Main
         Else
             LinkForm = New Form_Link
             LinkForm.Aufruf(ID_buttonCM, aa, CType(TabControl1.SelectedTab.Tag, System.Guid), lfdNrLink)
+            LinkForm.Dispose()
 
             If LinkForm.Result = eAenderArt.Abbruch Then
 

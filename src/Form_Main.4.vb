@@ -7,6 +7,7 @@ Partial Public Class Form_Main
         Try
             Dim fR As New Form_Register
             fR.Aufruf(TabControl1.SelectedTab.Tag, SelNode(), eAenderArt.Aendern)
+            fR.Dispose()
             ' Every result except cancel reloads the tabs so that a renamed tab shows its new
             ' text.
             If fR.Result <> eAenderArt.Abbruch Then

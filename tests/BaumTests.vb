@@ -92,9 +92,16 @@ Public Class BaumTests
         Assert.Equal({"R1", "R2"}, Reiter(h))
         Assert.Equal("R2", h.TabControl1.SelectedTab.Text)
 
-        ' ändern (Name und gesperrt)
-        Antworte(Register("R3", True))
+        ' ändern (Name und gesperrt); "Löschen" mit Nein beantwortet lässt OK nur ändern. Der Dialog wird danach freigegeben:
+        ' sonst wirft Monos Finalizer der Rückfrage, die er besaß, beim Beenden (GDI+ InvalidParameter).
+        Dim dialog As Form = Nothing
+        Antworte(New Action(Of Form)(Sub(f) f.BeginInvoke(New MethodInvoker(Sub()
+                                                                                 dialog = f : Antworte("No")
+                                                                                 CType(f, Form_Register).but_loeschen.PerformClick()
+                                                                                 Register("R3", True)(f)
+                                                                             End Sub))))
         h.RegisterUmbenennenToolStripMenuItem.PerformClick()
+        Assert.True(dialog.IsDisposed)
         Assert.True(CBool(Zeile("Register", "R3")("jn__gesperrt")))
         Assert.Equal({"R1", "R3    (gesperrt)"}, Reiter(h))
 
@@ -167,7 +174,9 @@ Public Class BaumTests
 
         ' leere Beschriftung, leerer Link und fehlende Datei
         Meldungen.Clear()
+        Dim dialog As Form = Nothing
         Antworte(Link(Sub(l)
+                          dialog = l
                           l.but_OK.PerformClick()
                           l.txt_sText.Text = "F" : l.but_OK.PerformClick()
                           l.txt_Link.Text = Path.Combine(Ordner, "fehlt.txt") : Antworte("No") : l.but_OK.PerformClick()
@@ -178,6 +187,7 @@ Public Class BaumTests
                       ": Fehlerhafte Datei-/Verzeichnis-Adresse. " & vbCrLf & vbCrLf & "Möchten Sie diese dennoch speichern?",
                       ": Fehlerhafte Datei-/Verzeichnis-Adresse. " & vbCrLf & vbCrLf & "Möchten Sie diese dennoch speichern?"}, Meldungen)
         Assert.Equal(6, Links(r1).Count)
+        Assert.True(dialog.IsDisposed)                  ' wie beim Register: sonst wirft der Finalizer der Meldungen beim Beenden
 
         ' ändern über das Kontextmenü des Knopfes: die Aufrufe bleiben bei gleichem Ziel und gehen bei neuem auf 0
         db_ExecuteNonQuery("UPDATE Links SET lon_Aufrufe=5", M_Prog.oDB.Conn)
