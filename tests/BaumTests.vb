@@ -340,16 +340,6 @@ Public Class BaumTests
         Return r.ID
     End Function
 
-    Private Shared Function NeuerLink(idRegister As Guid, text As String, Optional gesperrt As Boolean = False, Optional lfdNr As Integer = 0) As Guid
-        Dim l As New cLinks With {.idRegister = idRegister, .Text = text, .UrlPfad = "http://" & text, .lfdNr = lfdNr, .gesperrt = gesperrt, .Aufrufe = 0}
-        l.DatenSpeichernInDB(M_Prog.eAenderArt.Neu)
-        Return l.ID
-    End Function
-
-    Private Shared Function Wert(sql As String) As Object
-        Return DB_Scalar(sql, M_Prog.oDB.Conn)
-    End Function
-
     ''' <summary>Die Zeile der Tabelle mit dieser Bezeichnung (Links: txt_Text).</summary>
     Private Shared Function Zeile(tabelle As String, text As String) As DataRow
         Dim t As New Class_DBTabelle(tabelle, M_Prog.oDB.Conn)

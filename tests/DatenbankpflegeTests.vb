@@ -13,14 +13,8 @@ Public Class DatenbankpflegeTests
         Reg.DatenSpeichernInDB(M_Prog.eAenderArt.Neu)
     End Sub
 
-    Private Function NeuerLink(text As String, lfdNr As Long, Optional r As cRegister = Nothing) As Guid
-        Dim l As New cLinks With {.Text = text, .UrlPfad = "http://" & text, .idRegister = If(r, Reg).ID, .lfdNr = lfdNr}
-        l.DatenSpeichernInDB(M_Prog.eAenderArt.Neu)
-        Return l.ID
-    End Function
-
-    Private Function Wert(sql As String) As Object
-        Return DB_Scalar(sql, M_Prog.oDB.Conn)
+    Private Function NeuerLink(text As String, lfdNr As Integer, Optional r As cRegister = Nothing) As Guid
+        Return TestHilfe.NeuerLink(If(r, Reg).ID, text, lfdNr:=lfdNr)
     End Function
 
     ''' <summary>Öffnet die Einstellungen wie das Hauptfenster, klickt im Reiter "Datenbank" einen Knopf und schließt den Dialog danach.</summary>

@@ -59,6 +59,17 @@ Public Module TestHilfe
         Return f
     End Function
 
+    ''' <summary>Ein Link im Register, Ziel "http://" und Text; gibt seine ID.</summary>
+    Public Function NeuerLink(idRegister As Guid, text As String, Optional gesperrt As Boolean = False, Optional lfdNr As Integer = 0) As Guid
+        Dim l As New cLinks With {.idRegister = idRegister, .Text = text, .UrlPfad = "http://" & text, .lfdNr = lfdNr, .gesperrt = gesperrt, .Aufrufe = 0}
+        l.DatenSpeichernInDB(M_Prog.eAenderArt.Neu)
+        Return l.ID
+    End Function
+
+    Public Function Wert(sql As String) As Object
+        Return DB_Scalar(sql, M_Prog.oDB.Conn)
+    End Function
+
     ''' <summary>Die Zeilen, die xdotool ausgibt (bei search die Fenster-IDs).</summary>
     Public Function Xdotool(args As String) As String()
         Using x = Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
