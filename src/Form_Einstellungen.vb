@@ -353,6 +353,7 @@ Public Class Form_Einstellungen
     Private Sub but_Passwort_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles but_Passwort.Click
         Dim PWG As New Form_PWG
         PWG.Aufruf(2)
+        PWG.Dispose()
     End Sub
 
     ''' <summary>

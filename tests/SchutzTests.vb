@@ -46,15 +46,22 @@ Public Class SchutzTests
                End Sub
     End Function
 
-    ''' <summary>Einstellungen über den Knopf des Hauptfensters, dort "Passwort ändern" (später geklickt, in der Schleife der Einstellungen, damit der Timer Form_PWG bedient), dann "Schließen".</summary>
-    Private Sub PasswortAendern(alt As String, neu1 As String, neu2 As String, Optional abgewiesen As List(Of String) = Nothing)
+    ''' <summary>Einstellungen über den Knopf des Hauptfensters, dort "Passwort ändern" (später geklickt, in der Schleife der Einstellungen, damit der Timer Form_PWG bedient), dann "Schließen".
+    ''' Form_PWG wird nach dem Tick bedient, so beantwortet der Timer auch ihre Rückfrage (mit rueckfrage); gibt den Dialog.</summary>
+    Private Function PasswortAendern(alt As String, neu1 As String, neu2 As String, Optional abgewiesen As List(Of String) = Nothing, Optional rueckfrage As String = Nothing) As Form
+        Dim dialog As Form = Nothing
         Antworte(New Action(Of Form)(Sub(f) f.BeginInvoke(New MethodInvoker(Sub()
                                                                                  CType(f, Form_Einstellungen).but_Passwort.PerformClick()
                                                                                  CType(f, Form_Einstellungen).but_schliessen.PerformClick()
                                                                              End Sub))),
-                 Kennwort(alt, abgewiesen, neu1, neu2))
+                 New Action(Of Form)(Sub(f)
+                                         dialog = f
+                                         f.BeginInvoke(New MethodInvoker(Sub() Kennwort(alt, abgewiesen, neu1, neu2)(f)))
+                                     End Sub))
+        If rueckfrage IsNot Nothing Then Antworte(rueckfrage)
         Haupt.TSBut_Einstellungen.PerformClick()
-    End Sub
+        Return dialog
+    End Function
 
     ''' <summary>Die Taste F5 im Steuerelement, wie sie von der Tastatur kommt: WM_KEYDOWN in die Nachrichtenschleife (Monos XplatUI; ohne Fenstermanager wird unter Xvfb kein Fenster aktiv, SendKeys erreicht keins).</summary>
     Private Shared Sub DrueckeF5(c As Control)
@@ -108,8 +115,13 @@ Public Class SchutzTests
         Call New cBaum With {.Bezeichnung = "danach", .lfdNr = 3}.DatenSpeichernInDB(eAenderArt.Neu)
         PasswortAendern("falsch", "zwei", "zwei", abgewiesen)
         PasswortAendern("eins", "zwei", "drei", abgewiesen)
+        ' kein neues: die Rückfrage "löschen?" mit Nein beantwortet lässt das alte. Der Dialog wird danach freigegeben:
+        ' sonst wirft Monos Finalizer der Rückfrage, die er besaß, beim Beenden (GDI+ InvalidParameter).
+        Dim dialog = PasswortAendern("eins", "", "", abgewiesen, "No")
         ' falsches altes Kennwort: Feld geleert; zwei verschiedene neue: beide geleert
-        Assert.Equal({":zwei:zwei", "eins::"}, abgewiesen)
+        Assert.Equal({":zwei:zwei", "eins::", "eins::"}, abgewiesen)
+        Assert.Equal({"Passwort ändern: Es wurde kein Passwort erfasst." & vbCrLf & vbCrLf & "Soll es gelöscht werden?"}, Meldungen)
+        Assert.True(dialog.IsDisposed)
 
         Antworte(Kennwort("zwei"))
         Haupt.TSB_Schloss.PerformClick()
