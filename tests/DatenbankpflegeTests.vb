@@ -73,10 +73,7 @@ Public Class DatenbankpflegeTests
             Using alt = StarteExe()
                 Dim ersterHinweis = Fenster(hinweis, eigene)
                 Xdotool("key --window " & ersterHinweis & " Return")
-                ' "Einstellungen" steht rechts im unteren Werkzeugstreifen des Hauptfensters (nur ein Bild, kein eigenes Fenster)
-                Dim g = Xdotool("getwindowgeometry --shell " & Fenster("^ Starter$", eigene)).ToDictionary(Function(z) z.Split("="c)(0), Function(z) CInt(z.Split("="c)(1)))
-                Xdotool("mousemove " & (g("X") + g("WIDTH") - 14) & " " & (g("Y") + g("HEIGHT") - 12) & " click 1")
-                Xdotool("key --window " & Fenster("^Einstellungen$", eigene) & " ctrl+Tab")     ' Reiter "Datenbank"
+                Xdotool("key --window " & EinstellungenOeffnen(eigene) & " ctrl+Tab")     ' Reiter "Datenbank"
                 Klicke(Fenster("^gesicherte oder exportierte", eigene))
                 Dim wahl = Fenster("^Datensicherung wählen$", eigene)
                 Xdotool("windowfocus " & wahl)
@@ -98,11 +95,6 @@ Public Class DatenbankpflegeTests
         Finally
             For Each p In StarterProzesse() : p.Kill() : p.WaitForExit() : Next
         End Try
-    End Sub
-
-    ''' <summary>Klickt mit der Maus in das Fenster (einen Knopf).</summary>
-    Private Shared Sub Klicke(fenster As String)
-        Xdotool("mousemove --window " & fenster & " 5 5 click 1")
     End Sub
 
     ''' <summary>Die laufenden Prozesse von Starter.exe (mono mit Starter.exe in der Befehlszeile).</summary>

@@ -89,6 +89,19 @@ Public Module TestHilfe
         Return f
     End Function
 
+    ''' <summary>Klickt mit der Maus in das Fenster (einen Knopf).</summary>
+    Public Sub Klicke(fenster As String)
+        Xdotool("mousemove --window " & fenster & " 5 5 click 1")
+    End Sub
+
+    ''' <summary>Öffnet im Hauptfenster von Starter.exe (eigener Prozess) die Einstellungen; ihr Knopf steht rechts im unteren
+    ''' Werkzeugstreifen (nur ein Bild, kein eigenes Fenster). Gibt das Fenster der Einstellungen.</summary>
+    Public Function EinstellungenOeffnen(eigene As String()) As String
+        Dim g = Xdotool("getwindowgeometry --shell " & Fenster("^ Starter$", eigene)).ToDictionary(Function(z) z.Split("="c)(0), Function(z) CInt(z.Split("="c)(1)))
+        Xdotool("mousemove " & (g("X") + g("WIDTH") - 14) & " " & (g("Y") + g("HEIGHT") - 12) & " click 1")
+        Return Fenster("^Einstellungen$", eigene)
+    End Function
+
     ''' <summary>Der Datenordner von Starter.exe als eigenem Prozess: Firma\Produkt (im Testlauf gibt My.Application die des Runners).</summary>
     Public Function ExeOrdner() As String
         Return Directory.CreateDirectory(Path.Combine(Environment.GetEnvironmentVariable("XDG_CONFIG_HOME"), "Softwarehaus", "Starter")).FullName

@@ -3,14 +3,14 @@ Public Class UpdateTests
     Implements IDisposable
     Private ReadOnly Ordner As String = NeueUmgebung()
     Private ReadOnly Setup As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "Desktop", "StarterSetup.exe")
-    Private Server As Process
+    Private Server, Programm As Process
 
-    ''' <summary>Startet den Stellvertreter mit einer Kopie von files/ (update.ini mit dieser Version) auf einem freien Port und stellt http_proxy darauf.</summary>
-    Private Sub ServerStarten(version As String)
+    ''' <summary>Startet den Stellvertreter mit einer Kopie von files/ (update.ini mit dieser Version, ohne wie ausgeliefert) auf einem freien Port und stellt http_proxy darauf.</summary>
+    Private Sub ServerStarten(Optional version As String = Nothing)
         Dim stub = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs/UpdateServer"))
         Dim dateien = Path.Combine(Ordner, "updateserver")
         My.Computer.FileSystem.CopyDirectory(Path.Combine(stub, "files"), dateien)
-        Call New Class_Datei().INIWrite(Path.Combine(dateien, "update.ini"), "starter", "version", version)
+        If version IsNot Nothing Then Call New Class_Datei().INIWrite(Path.Combine(dateien, "update.ini"), "starter", "version", version)
         Server = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(stub, "bin/Debug/net48/UpdateServer.exe") & """ """ & dateien & """ 0") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Dim zeile = Server.StandardOutput.ReadLine() ' listening on 127.0.0.1:PORT
         Proxy("http://" & zeile.Substring(zeile.LastIndexOf(" "c) + 1))
@@ -90,8 +90,31 @@ Public Class UpdateTests
         Assert.Contains("Updateprüfung konnte nicht fehlerfrei beendet werden.", meldung)
     End Sub
 
+    ''' <summary>Starter.exe als eigener Prozess, denn "Programm beenden / Update installieren" beendet ihn (End); bedient mit xdotool.
+    ''' Das geladene Setup (Stand-in) schreibt seine Argumente in SETUP_PROTOKOLL.</summary>
+    <Fact>
+    Public Sub Update_installieren_startet_das_geladene_Setup_und_beendet_das_Programm()
+        ServerStarten()                                             ' 4.0.1: ein kostenloses Update für Starter.exe 4.0.0
+        File.Delete(Setup)
+        Dim protokoll = Path.Combine(Ordner, "setup.txt")
+        Environment.SetEnvironmentVariable("SETUP_PROTOKOLL", protokoll)
+        Dim eigene = Xdotool("search --name .")
+        Programm = StarteExe()
+        Xdotool("key --window " & Fenster("^" & M_Prog.Programmbezeichnung & "$", eigene) & " Return")
+        EinstellungenOeffnen(eigene)
+        For Each knopf In {"^Auf Update pr", "^Pr.*fung starten$", "zum Download", "^Download starten$", "^Programm beenden"}      ' xdotool sucht ohne Umlaute
+            Klicke(Fenster(knopf, eigene))
+        Next
+        Assert.True(Programm.WaitForExit(10000), "Starter läuft weiter")
+        Warte(Function() File.Exists(protokoll))
+        Assert.Equal({""}, File.ReadAllLines(protokoll))
+        Environment.SetEnvironmentVariable("SETUP_PROTOKOLL", Nothing)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
-        If Server IsNot Nothing AndAlso Not Server.HasExited Then Server.Kill() : Server.WaitForExit()
+        For Each p In {Server, Programm}
+            If p IsNot Nothing AndAlso Not p.HasExited Then p.Kill() : p.WaitForExit()
+        Next
         File.Delete(Setup)
     End Sub
 End Class
