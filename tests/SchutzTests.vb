@@ -118,7 +118,7 @@ Public Class SchutzTests
         ' kein neues: die Rückfrage "löschen?" mit Nein beantwortet lässt das alte. Der Dialog wird danach freigegeben:
         ' sonst wirft Monos Finalizer der Rückfrage, die er besaß, beim Beenden (GDI+ InvalidParameter).
         Dim dialog = PasswortAendern("eins", "", "", abgewiesen, "No")
-        ' falsches altes Kennwort: Feld geleert; zwei verschiedene neue: beide geleert
+        ' falsches altes Kennwort: Feld geleert; zwei verschiedene neue: beide geleert; Rückfrage mit Nein: Dialog bleibt offen
         Assert.Equal({":zwei:zwei", "eins::", "eins::"}, abgewiesen)
         Assert.Equal({"Passwort ändern: Es wurde kein Passwort erfasst." & vbCrLf & vbCrLf & "Soll es gelöscht werden?"}, Meldungen)
         Assert.True(dialog.IsDisposed)

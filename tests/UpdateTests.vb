@@ -108,7 +108,6 @@ Public Class UpdateTests
         Assert.True(Programm.WaitForExit(10000), "Starter läuft weiter")
         Warte(Function() File.Exists(protokoll))
         Assert.Equal({""}, File.ReadAllLines(protokoll))
-        Environment.SetEnvironmentVariable("SETUP_PROTOKOLL", Nothing)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -116,5 +115,6 @@ Public Class UpdateTests
             If p IsNot Nothing AndAlso Not p.HasExited Then p.Kill() : p.WaitForExit()
         Next
         File.Delete(Setup)
+        Environment.SetEnvironmentVariable("SETUP_PROTOKOLL", Nothing)
     End Sub
 End Class

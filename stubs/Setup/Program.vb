@@ -4,9 +4,10 @@
 Module Program
 
     Sub Main(args As String())
-        Console.WriteLine("setup: gestartet mit """ & String.Join(" ", args) & """")
+        Dim argumente As String = String.Join(" ", args)
+        Console.WriteLine("setup: gestartet mit """ & argumente & """")
         Dim protokoll As String = Environment.GetEnvironmentVariable("SETUP_PROTOKOLL")
-        If Not String.IsNullOrEmpty(protokoll) Then IO.File.AppendAllText(protokoll, String.Join(" ", args) & vbLf)
+        If Not String.IsNullOrEmpty(protokoll) Then IO.File.AppendAllText(protokoll, argumente & vbLf)
     End Sub
 
 End Module
