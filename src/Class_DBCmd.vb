@@ -18,6 +18,7 @@ Public Class Class_DBCmd
             Return iRec
         Catch ex As Exception
             Class_Fehler.Fehler(ex, "db_executeNonQuery")
+            If conn.State = ConnectionState.Open Then conn.Close()
             ' If the command fails, the error is reported and 0 comes back, the same value as when
             ' no rows were changed.
             Return iRec

@@ -21,6 +21,8 @@ Module Service
 
         cmd = New OleDbCommand(msg, oDB.Conn)
 
+        ' A list bound by an earlier call must be unbound first, or Items.Clear throws.
+        com.DataSource = Nothing
         com.Items.Clear()
         ' The fourth character of the control name (1-based) must be "g". Otherwise the method
         ' stops after clearing Items and the list stays empty.
@@ -73,6 +75,7 @@ Module Service
         Dim cmd As New OleDbCommand("SELECT txt_Text, lon_IdentNr FROM Listen WHERE txt_Kategorie =? ORDER BY byt_Nr", oDB.Conn)
         cmd.Parameters.AddWithValue("@Kategorie", Trim(sKategorie))
         Dim TextStringOdeZahl As Boolean = Nothing
+        com.DataSource = Nothing
         com.Items.Clear()
         'Berechne
         If Mid(com.Name, 4, 1).ToLower = "i" Then
@@ -111,7 +114,7 @@ Module Service
                 Class_Fehler.Fehler(ex, "Service > ListeInComboLaden")
                 If oDB.Conn.State = ConnectionState.Open Then oDB.Conn.Close()
             End Try
-            Reader.Close()
+            If Reader IsNot Nothing Then Reader.Close()
         Else
             Try
                 If mitLeerzeile = True Then
@@ -139,7 +142,7 @@ Module Service
                 Class_Fehler.Fehler(ex, "Service > ListeInComboLaden")
                 If oDB.Conn.State = ConnectionState.Open Then oDB.Conn.Close()
             End Try
-            Reader.Close()
+            If Reader IsNot Nothing Then Reader.Close()
         End If
     End Sub
     ''' <summary>
@@ -150,6 +153,7 @@ Module Service
         Dim cmd As New OleDbCommand("SELECT txt_Text, lon_IdentNr FROM Listen WHERE txt_Kategorie =? ORDER BY byt_Nr", oDB.Conn)
         cmd.Parameters.AddWithValue("@Kategorie", Trim(sKategorie))
         Dim TextStringOdeZahl As Boolean = Nothing
+        com.DataSource = Nothing
         com.Items.Clear()
         'Berechne
         If Mid(com.Name, 4, 1).ToLower = "i" Then
@@ -186,7 +190,7 @@ Module Service
                 Class_Fehler.Fehler(ex, "Service > ListeInComboLaden")
                 If oDB.Conn.State = ConnectionState.Open Then oDB.Conn.Close()
             End Try
-            Reader.Close()
+            If Reader IsNot Nothing Then Reader.Close()
         Else
             Try
                 If mitLeerzeile = True Then
@@ -210,7 +214,7 @@ Module Service
                 Class_Fehler.Fehler(ex, "Service > ListeInComboLaden")
                 If oDB.Conn.State = ConnectionState.Open Then oDB.Conn.Close()
             End Try
-            Reader.Close()
+            If Reader IsNot Nothing Then Reader.Close()
         End If
     End Sub
 
@@ -283,7 +287,7 @@ Module Service
                 If IsDBNull(o) Then
                     Return Date.MinValue
                 Else
-                    Return CStr(o)
+                    Return CDate(o)
                 End If
             Case Else
                 If IsDBNull(o) Then
@@ -431,8 +435,7 @@ Public Class Class_GesperrtVererben
         Dim row As DataRow
 
         For Each row In DT.Get_DT.Rows
-            RegisterGesperrtGeaendert(CType(row("ID"), Guid), CType(row("jn__gesperrt"), Boolean))
-            Baum(CType(row("ID"), Guid), CType(row("jn__gesperrt"), Boolean))
+            ToLinks(CType(row("ID"), Guid), CType(row("jn__gesperrt"), Boolean))
         Next
         DT = Nothing
     End Sub

@@ -145,7 +145,7 @@ Public Class cLinks
             Class_Fehler.Fehler(ex, "cLinks > DatenLesenAusDB1")
         Finally
             If Not MitTR Then oDB.Conn.Close()
-            reader.Close()
+            If reader IsNot Nothing Then reader.Close()
         End Try
     End Sub
     Friend Sub DatenSpeichernInDB(Aenderart As eAenderArt, TR As OleDbTransaction)
@@ -214,7 +214,13 @@ Public Class cLinks
         End If
 
         If Not MitTR Then oDB.Conn.Open()
-        Dim n As Integer = cmd.ExecuteNonQuery
+        Dim n As Integer
+        Try
+            n = cmd.ExecuteNonQuery
+        Finally
+            ' Closed even when the statement fails, so the next Open of the shared connection works.
+            If Not MitTR Then oDB.Conn.Close()
+        End Try
 
         ' A count other than one is only reported, not thrown, so the caller carries on and a
         ' transaction is not rolled back here. Deleting a row that is already gone reports 0.
@@ -222,8 +228,6 @@ Public Class cLinks
             MessageBox.Show(n.ToString & " Datensätze geändert/aufgenommen/gelöscht in cLinks." & vbCrLf & "Bitte informieren Sie den Softwaresupport.", "Es ist ein Fehler aufgetreten.")
             Class_Fehler.SchreibeInFehlerdatei(n.ToString & " Datensätze geändert/aufgenommen/gelöscht" & vbCrLf & "cLinks" & vbCrLf & "ID: " & Me._ID.ToString)
         End If
-
-        If Not MitTR Then oDB.Conn.Close()
 
     End Sub
 
@@ -296,7 +300,7 @@ Public Class cBaum
             Class_Fehler.Fehler(ex, "cBaum > DatenLesenAusDB1")
         Finally
             oDB.Conn.Close()
-            reader.Close()
+            If reader IsNot Nothing Then reader.Close()
         End Try
     End Sub
     Friend Sub DatenSpeichernInDB(Aenderart As eAenderArt, TR As OleDbTransaction)
@@ -341,15 +345,18 @@ Public Class cBaum
         End If
 
         If Not MitTR Then oDB.Conn.Open()
-        Dim n As Integer = cmd.ExecuteNonQuery
+        Dim n As Integer
+        Try
+            n = cmd.ExecuteNonQuery
+        Finally
+            If Not MitTR Then oDB.Conn.Close()
+        End Try
 
         ' A count other than one only shows a message box; nothing is thrown and the caller
         ' carries on.
         If n <> 1 Then
             MsgBox(n.ToString & " Datensätze geändert/aufgenommen/gelöscht")
         End If
-
-        If Not MitTR Then oDB.Conn.Close()
 
     End Sub
 
@@ -418,7 +425,7 @@ Public Class cRegister
             Class_Fehler.Fehler(ex, "cRegister > DatenLesenAusDB1")
         Finally
             oDB.Conn.Close()
-            reader.Close()
+            If reader IsNot Nothing Then reader.Close()
         End Try
     End Sub
     Friend Sub DatenSpeichernInDB(Aenderart As eAenderArt, TR As OleDbTransaction)
@@ -463,13 +470,16 @@ Public Class cRegister
         End If
 
         If Not MitTR Then oDB.Conn.Open()
-        Dim n As Integer = cmd.ExecuteNonQuery
+        Dim n As Integer
+        Try
+            n = cmd.ExecuteNonQuery
+        Finally
+            If Not MitTR Then oDB.Conn.Close()
+        End Try
 
         If n <> 1 Then
             MsgBox(n.ToString & " Datensätze geändert/aufgenommen/gelöscht")
         End If
-
-        If Not MitTR Then oDB.Conn.Close()
 
     End Sub
 

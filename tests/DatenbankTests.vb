@@ -1,4 +1,5 @@
-' Die Datenbankschicht über die Klassen des Programms: Class_DB_Access, Class_DBCmd, Class_DBTabelle, Class_Datei.
+' Die Datenbankschicht über die Klassen des Programms: Class_DB_Access, Class_DBCmd, Class_DBTabelle, Class_Datei,
+' die Datensatzklassen, die Auswahllisten von Service und Class_GesperrtVererben.
 Public Class DatenbankTests
     Private ReadOnly Ordner As String = NeueUmgebung()
     Private ReadOnly DB As DB.Class_DB_Access = M_Prog.oDB
@@ -32,6 +33,37 @@ Public Class DatenbankTests
         t.Daten_Speichern_in_DB()
         Assert.Equal(4711, CInt(DB_Scalar("SELECT lon_processID FROM Links WHERE txt_Text='L1'", DB.Conn)))
         Assert.Equal(ConnectionState.Closed, DB.Conn.State)
+    End Sub
+
+    <Fact>
+    Public Sub Lesen_ohne_erreichbare_Datenbank_meldet_den_Fehler_und_wirft_nicht()
+        DB.Init("starter.mdb", Ordner, "")
+        File.Move(DB.Get_DBPfadDatei, DB.Get_DBPfadDatei & ".weg")
+        Antworte()
+        Call New cLinks().DatenLesenAusDB(Guid.NewGuid())
+        Call New cBaum().DatenLesenAusDB(Guid.NewGuid())
+        Call New cRegister().DatenLesenAusDB(Guid.NewGuid())
+        For Each name In {"comiListe", "comsListe"}                ' gebundene Liste (Zahl) und Textliste
+            Service.ComboFuellen_TabellenListe(New ComboBox With {.Name = name}, "x", False)
+            Service.ComboFuellen_Listen(New ComboBox With {.Name = name}, "x", False)
+        Next
+        Assert.Equal({"cLinks", "cBaum", "cRegister", "Service", "Service", "Service", "Service"},
+                     Meldungen.Select(Function(m) m.Split({vbCrLf}, StringSplitOptions.None)(0).Split(":"c).Last().Split(">"c)(0).Trim()))
+    End Sub
+
+    <Fact>
+    Public Sub Sperre_einer_Kategorie_geht_an_ihre_Register_und_Links()
+        DB.Init("starter.mdb", Ordner, "")
+        Dim b As New cBaum With {.Bezeichnung = "K", .lfdNr = 0}
+        b.DatenSpeichernInDB(M_Prog.eAenderArt.Neu)
+        Dim r As New cRegister With {.idBaum = b.ID, .Bezeichnung = "R", .lfdNr = 0}
+        r.DatenSpeichernInDB(M_Prog.eAenderArt.Neu)
+        NeuerLink(r.ID, "L")
+        Dim v As New Class_GesperrtVererben
+        v.RegisterGesperrtGeaendert(b.ID, True)
+        v.ENDE()
+        Assert.True(CBool(DB_Scalar("SELECT jn__gesperrt FROM Register", DB.Conn)))
+        Assert.True(CBool(DB_Scalar("SELECT jn__gesperrt FROM Links", DB.Conn)))
     End Sub
 
     <Fact>
