@@ -269,7 +269,7 @@ Partial Public Class Form_Main
                 Case 2  '2 = große Icons
                     .View = View.LargeIcon
                 Case 3  '3 = Liste
-                    .View = View.Tile
+                    .View = View.List
             End Select
 
             .Columns.Add("Bezeichnung", 200, HorizontalAlignment.Left)

@@ -60,6 +60,7 @@ Partial Public Class Form_Main
     End Sub
 
     Private Sub Register_Loeschen()
+        If TabControl1.TabPages.Count = 0 Then Exit Sub
         Dim tempTab As TabPage = TabControl1.SelectedTab
         ' A tab may only be deleted once it holds no links.
         Dim SQlWhere As String = "Select count(*) FROM Links WHERE id__idRegister={Guid {" & tempTab.Tag.ToString & "}}"

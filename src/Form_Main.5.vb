@@ -246,8 +246,8 @@ Partial Public Class Form_Main
                 ' "c:\tools\app.exe -x", position is 13, datei is the first 16 characters
                 ' "c:\tools\app.exe" and parameter is "-x".
                 Dim position As Integer = InStr(komplett, ".exe")
-                Dim datei As String = Mid(komplett, 1, position + 3).Trim
-                Dim parameter As String = Mid(komplett, position + 4).Trim
+                Dim datei As String = Mid(URL.Trim, 1, position + 3).Trim
+                Dim parameter As String = Mid(URL.Trim, position + 4).Trim
                 'Existiert die Datei
                 If parameter = "" Then GoTo WeiterLabel
                 Dim prog As String = System.IO.Path.GetFileName(datei)
@@ -258,14 +258,15 @@ Partial Public Class Form_Main
                 Dim pInfo As New ProcessStartInfo()
                 pInfo.Arguments = parameter
                 ' The program is started by its file name, with its own folder as the working
-                ' directory. Both are taken from the lower-cased text.
+                ' directory. Both keep the case of the stored text; only ".exe" is searched in
+                ' the lower-cased copy.
                 pInfo.FileName = prog
                 pInfo.WorkingDirectory = Pfad
 
 
                 Prozess = Process.Start(pInfo)
                 '
-                Call AufrufInDTaufnehmen(Prozess, URL.ToLower.Trim())
+                Call AufrufInDTaufnehmen(Prozess, URL)
 
                 GoTo Weiterdo
             End If
@@ -276,7 +277,7 @@ WeiterLabel:
             ' A string that is not a valid file path, as many web links are, can throw here and is
             ' then handed straight to the shell at WeiterLabel2.
             Try
-                FI = New System.IO.FileInfo(URL.ToLower.Trim())
+                FI = New System.IO.FileInfo(URL.Trim())
             Catch ex As Exception
                 GoTo WeiterLabel2
             End Try
@@ -338,7 +339,7 @@ Weiterdo:
                     On Error Resume Next
                     D("lon_processID") = pr.Id
                     D("txt_S1") = pr.ProcessName
-                    D("txt_S2") = pr.MainWindowTitle(0)
+                    D("txt_S2") = Strings.Left(pr.MainWindowTitle, 100)
                     On Error GoTo 0
                 End If
             End If
@@ -380,9 +381,9 @@ Weiterdo:
                         End Try
 
                     Else 'Wenn es keine ID gibt, oder das Fenster noch nicht vorhanden ist
-                        ' For "c:\docs\plan.xlsx" the window title must contain "plan". An empty
-                        ' name part counts as found in every title.
-                        If InStr(PR.MainWindowTitle, IO.Path.GetFileNameWithoutExtension(Zeile("txt_urlpfad"))) > 0 Then
+                        ' For "c:\docs\plan.xlsx" the window title must contain "plan". A row with an
+                        ' empty name part matches no window.
+                        If IO.Path.GetFileNameWithoutExtension(Zeile("txt_urlpfad")) <> "" AndAlso InStr(PR.MainWindowTitle, IO.Path.GetFileNameWithoutExtension(Zeile("txt_urlpfad"))) > 0 Then
 
                             Dim PH As Integer = CType(PR.Id, IntPtr)
                             PH = CType(FindWindow(Nothing, PR.MainWindowTitle), IntPtr)
@@ -450,7 +451,7 @@ Weiterdo:
 
                         zz += 1
                     Else 'Wenn es keine ID gibt, oder das Fenster noch nicht vorhanden ist
-                        If InStr(PR.MainWindowTitle, IO.Path.GetFileNameWithoutExtension(Zeile("txt_urlpfad"))) > 0 Then
+                        If IO.Path.GetFileNameWithoutExtension(Zeile("txt_urlpfad")) <> "" AndAlso InStr(PR.MainWindowTitle, IO.Path.GetFileNameWithoutExtension(Zeile("txt_urlpfad"))) > 0 Then
 
                             Dim PH As Integer = CType(FindWindow(Nothing, PR.MainWindowTitle), IntPtr)
 
@@ -482,12 +483,11 @@ Weiterdo:
 
     Friend Sub Start()
 
+        StringListe.Clear()
+        alleStrings = ""
         For Each PR As Process In System.Diagnostics.Process.GetProcesses()
             If PR.MainWindowTitle <> String.Empty Then
                 StringListe.Add(PR.MainWindowTitle)
-
-                ' alleStrings is never reset here, so every call adds to the text of the previous
-                ' ones.
                 alleStrings += vbCrLf & PR.MainWindowTitle & " / " & PR.ProcessName & " /ID: " & PR.Id.ToString
             End If
         Next

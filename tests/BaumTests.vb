@@ -82,6 +82,9 @@ Public Class BaumTests
         Antworte(Kategorie("K"))
         h.TSB_NeuBaumEintrag.PerformClick()
         Dim k = Zeile("Baum", "K")("ID")
+        ' löschen ohne Register: nichts geschieht
+        h.RegisterLöschenToolStripMenuItem.PerformClick()
+        Assert.Single(Meldungen)
         Antworte(Register("R1"))
         h.TS_NeuRegister.PerformClick()
         Antworte(Register("R2"))

@@ -55,16 +55,22 @@ Public Class OeffnenTests
         Return If(File.Exists(datei), File.ReadAllLines(datei), {})
     End Function
 
+    ' Unter Mono heißt jedes Fenster "null" und FindWindow fehlt: laufen die Programme noch, bricht der Abgleich ab (Wirt)
+    Private Sub WarteAufEndeDerProgramme()
+        Warte(Function() Not File.ReadAllLines(Aufrufe).Any(Function(s) Process.GetProcesses().Any(Function(p) p.Id = CInt(s.Split(" "c)(0)))))
+    End Sub
+
     <Fact>
     Public Sub Button_startet_Programm_Parameter_und_Ordner_und_zaehlt_Doppelklick_startet()
-        Dim prog = Programm("prog.sh"), app = Programm("app.exe"), ordner = Path.Combine(Ziel, "ordner")
+        ' Groß- und Kleinschreibung von Programm, Parametern und Ordner bleibt erhalten
+        Dim prog = Programm("prog.sh"), app = Programm("App.exe"), ordner = Path.Combine(Ziel, "Ordner")
         Directory.CreateDirectory(ordner)
-        StarteMitLinks(L(prog), L(app & " -x"), L(ordner))
+        StarteMitLinks(L(prog), L(app & " -X"), L(ordner))
         Dim knoepfe = Haupt.TabControl1.SelectedTab.Controls(0).Controls.OfType(Of Button)().ToList()
         Assert.Equal(3, knoepfe.Count)
 
         knoepfe(0).PerformClick()
-        ' Windows findet "app.exe" im Arbeitsordner; Mono sucht ein Programm ohne Pfad im aktuellen Ordner (Wirt).
+        ' Windows findet "App.exe" im Arbeitsordner; Mono sucht ein Programm ohne Pfad im aktuellen Ordner (Wirt).
         Dim vorher = Environment.CurrentDirectory
         Environment.CurrentDirectory = Ziel
         Try
@@ -76,11 +82,16 @@ Public Class OeffnenTests
 
         Dim z = Zeilen(Aufrufe, 2)
         Assert.Contains(z, Function(s) s.EndsWith(" prog.sh "))
-        Assert.Contains(z, Function(s) s.EndsWith(" app.exe -x"))
+        Assert.Contains(z, Function(s) s.EndsWith(" App.exe -X"))
         Assert.Equal({ordner}, Zeilen(Protokoll, 1))
         Assert.Equal(1, CInt(Feld("lon_Aufrufe", prog)))
-        Assert.Equal(1, CInt(Feld("lon_Aufrufe", app & " -x")))
+        Assert.Equal(1, CInt(Feld("lon_Aufrufe", app & " -X")))
         Assert.Equal(1, CInt(Feld("lon_Aufrufe", ordner)))
+        ' die Prozessdaten des Programms mit Parametern kommen mit "Pos speichern" in die Datenbank
+        WarteAufEndeDerProgramme()
+        Antworte("OK")
+        Haupt.TSB_PositionSpeichern.PerformClick()
+        Assert.Equal(CInt(z.Single(Function(s) s.EndsWith(" App.exe -X")).Split(" "c)(0)), CInt(Feld("lon_processID", app & " -X")))
 
         ' Listenansicht: Doppelklick auf den ersten Eintrag startet ihn
         Haupt.TSBut_Liste1.PerformClick()
@@ -106,13 +117,13 @@ Public Class OeffnenTests
     <Fact>
     Public Sub Alle_oeffnen_dann_Pos_speichern_schreibt_Prozessdaten_und_anordnen_laeuft()
         Dim a = Programm("a.sh"), b = Programm("b.sh"), c = Programm("c.sh")
-        StarteMitLinks(L(a), L(b, True), L(c))
+        ' ein Link ohne Namensteil (endet mit "/") passt auf kein Fenster
+        StarteMitLinks(L(a), L(b, True), L(c), L("http://x.example/", True))
         Haupt.TSMI_alle_oeffnen.PerformClick()
         ' Startreihenfolge = PID-Reihenfolge
         Dim z = Zeilen(Aufrufe, 2).OrderBy(Function(s) CInt(s.Split(" "c)(0))).Select(Function(s) s.Split(" "c)(1)).ToArray()
         Assert.Equal({"a.sh", "c.sh"}, z)
-        ' Unter Mono heißt jedes Fenster "null" und FindWindow fehlt: laufen die Programme noch, bricht der Abgleich ab (Wirt)
-        Warte(Function() Not File.ReadAllLines(Aufrufe).Any(Function(s) Process.GetProcesses().Any(Function(p) p.Id = CInt(s.Split(" "c)(0)))))
+        WarteAufEndeDerProgramme()
 
         Antworte("OK")
         Haupt.TSB_PositionSpeichern.PerformClick()
