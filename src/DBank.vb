@@ -218,6 +218,7 @@ KonnektionOK:
             swp = ""
         End If
 
+        Passw.Dispose()
         Return Passw.Result
     End Function
 

@@ -4,15 +4,8 @@ Public Class Form_DS
     ' Class_ZipSev (mit der .mdb darin) oder eine einfache Kopie der .mdb.
     ' Das Formular selbst wird nicht angezeigt; Aufruf zeigt nur die Dateiauswahl.
 
-    Private bGefragt As Boolean = False
-    Private bWiederhergestellt As Boolean = False
-
-    ' True, wenn die Datenbank ersetzt wurde. Weitere Aufrufe fragen nicht erneut, sondern
-    ' geben das Ergebnis des ersten zurück.
+    ' True, wenn die Datenbank ersetzt wurde.
     Public Function Aufruf() As Boolean
-        If bGefragt Then Return bWiederhergestellt
-        bGefragt = True
-
         Dim OD As New OpenFileDialog
         OD.Title = "Datensicherung wählen"
         OD.Filter = "Datensicherungen (*.zip;*.mdb)|*.zip;*.mdb|Zip-Dateien (*.zip)|*.zip|Datenbank-Dateien (*.mdb)|*.mdb"
@@ -48,7 +41,6 @@ Public Class Form_DS
 
         MessageBox.Show("Die Datenbank wurde wiederhergestellt aus:" & vbNewLine & OD.FileName,
                         "Datenbank wiederherstellen", MessageBoxButtons.OK, MessageBoxIcon.Information)
-        bWiederhergestellt = True
         Return True
     End Function
 

@@ -235,11 +235,11 @@ Public Class Form_Einstellungen
 
     Private Sub But_DBImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles But_DBImport.Click
         Dim frmDS = New Form_DS
-        frmDS.Aufruf()
+        Dim bWiederhergestellt As Boolean = frmDS.Aufruf()
 
 
         ' Restarts only when the restore dialog reports success.
-        If frmDS.Aufruf Then
+        If bWiederhergestellt Then
             frmDS.Close()
             frmDS.Dispose()
 
@@ -348,6 +348,7 @@ Public Class Form_Einstellungen
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim frmUpdate As New Form_Update(ProgrammURL, "starter")
         frmUpdate.ShowDialog()
+        frmUpdate.Dispose()
     End Sub
 
     Private Sub but_Passwort_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles but_Passwort.Click

@@ -194,6 +194,7 @@ Public Class Form_Update
                 End Select
                 If Hauptversion = "" Then
                     lbl_Pruefung0.Text = "Prüfung fehlgeschlagen"
+                    Me.Cursor = Cursors.Default
                     Exit Sub
                 End If
                 If CInt(Hauptversion) > MVers Then neueHauptversion = True
@@ -364,6 +365,8 @@ Public Class Form_Update
             Return True
         Catch ex As Exception
             lbl_Download_action.Text = vbCrLf & "Fehler beim Download aufgetreten: " & ex.Message
+            If flStream IsNot Nothing Then flStream.Close()
+            If HttpWResp IsNot Nothing Then HttpWResp.Close()
             Lbl_DownloadZielPfadDatei.Text = ""
             ProgressBar2.Visible = False
             Return False

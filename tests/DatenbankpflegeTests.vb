@@ -159,7 +159,7 @@ Public Class DatenbankpflegeTests
     End Sub
 
     <Fact>
-    Public Sub Abbrechen_aendert_nichts_und_mdb_Kopie_wird_einmal_gefragt_eingespielt()
+    Public Sub Abbrechen_aendert_nichts_und_mdb_Kopie_wird_eingespielt()
         NeuerLink("a", 7)
         Dim kopie = Path.Combine(Ordner, "kopie.mdb")
         File.Copy(M_Prog.oDB.Get_DBPfadDatei, kopie)
@@ -173,10 +173,9 @@ Public Class DatenbankpflegeTests
         ImDialog(Function(e) e.But_Neunummerierung, "No")
         Assert.Equal(7, CInt(Wert("SELECT MIN(lon_lfdNr) FROM Links")))
 
-        ' eine einfache .mdb-Kopie ersetzt die Datenbank; der zweite Aufruf fragt nicht mehr
+        ' eine einfache .mdb-Kopie ersetzt die Datenbank
         Dim ds As New Form_DS
         Antworte(Datei(kopie), "OK")
-        Assert.True(ds.Aufruf())
         Assert.True(ds.Aufruf())
         Assert.Equal(1, CInt(Wert("SELECT COUNT(*) FROM Links")))
         Beende(Haupt)
