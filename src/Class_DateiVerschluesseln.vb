@@ -36,6 +36,7 @@ Class Class_DateiVerschluesseln
     'Read contents of the input file.
     Dim bytearrayinput(CInt(fsInput.Length - 1)) As Byte
     fsInput.Read(bytearrayinput, 0, bytearrayinput.Length)
+    fsInput.Close()
     'Write the contents of the input file to the crypto stream.
     cryptostream.Write(bytearrayinput, 0, bytearrayinput.Length)
     cryptostream.Close()
@@ -58,18 +59,19 @@ Class Class_DateiVerschluesseln
     'AES decryption transform on incoming bytes.
     Dim cryptostreamDecr As New CryptoStream(fsread, _
           desdencrypt, CryptoStreamMode.Read)
-    ' Print the contents of the decrypted file.
-    Dim fsDecrypted As New StreamWriter(sOutputFilename)
-    fsDecrypted.Write((New StreamReader( _
-           cryptostreamDecr)).ReadToEnd())
+    ' Write the decrypted bytes unchanged to the output file.
+    Dim fsDecrypted As New FileStream(sOutputFilename, _
+        FileMode.Create, FileAccess.Write)
+    cryptostreamDecr.CopyTo(fsDecrypted)
 
     fsDecrypted.Flush()
     fsDecrypted.Close()
+    cryptostreamDecr.Close()
   End Sub
   '
-  ' Datei verschlüsseln
+  ' Datei verschlüsseln; gibt den Schlüssel zurück, den Datei_entschluesseln braucht
   '
-  Public Sub Datei_verschluesseln(ByVal pfaddatei As String, ByVal pfaddateivers As String)
+  Public Function Datei_verschluesseln(ByVal pfaddatei As String, ByVal pfaddateivers As String) As String
     ' Einmal-Pad erzeugen
     Dim strOneTimePad As String = GenerateKey()
 
@@ -80,13 +82,13 @@ Class Class_DateiVerschluesseln
 
     ' Datei verschlüsseln
     EncryptFile(pfaddatei, pfaddateivers, strOneTimePad)
-  End Sub
+    Return strOneTimePad
+  End Function
   '
   ' Datei entschlüsseln
   '
-  Public Sub Datei_entschluesseln(ByVal pfaddateivers As String, ByVal pfaddatei As String)
-    ' Einmal-Pad erzeugen
-    Dim strOneTimePad As String = GenerateKey()
+  Public Sub Datei_entschluesseln(ByVal pfaddateivers As String, ByVal pfaddatei As String, ByVal strOneTimePad As String)
+    ' Einmal-Pad: der Schlüssel, den Datei_verschluesseln zurückgegeben hat
 
     ' Einmal-Pad an eine feste Speicherstelle kopieren,
     ' damit es nicht von der .NET-Laufzeitumgebung bewegt

@@ -122,16 +122,19 @@ Public Class Form_ProgStart_Testversion
 
     Private Sub PictureBox1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PanelLinks.Paint
         'Drawing text vertically
-        DrawTextV("elrador", e.Graphics, Color.DarkGray, New Font("Verdana", 20, FontStyle.Bold), 7, 115)
-        DrawTextV("Software", e.Graphics, Color.DarkGray, New Font("Verdana", 20, FontStyle.Regular), 7, 240)
+        Using oFontFett As New Font("Verdana", 20, FontStyle.Bold), oFont As New Font("Verdana", 20, FontStyle.Regular)
+            DrawTextV("elrador", e.Graphics, Color.DarkGray, oFontFett, 7, 115)
+            DrawTextV("Software", e.Graphics, Color.DarkGray, oFont, 7, 240)
+        End Using
     End Sub
 
     Private Sub DrawTextV(ByVal sText As String, ByVal g As System.Drawing.Graphics, ByVal ForeColor As System.Drawing.Color, ByVal oFont As System.Drawing.Font, ByVal x As Single, ByVal y As Single)
         'Draw string Verticaly
-        Dim sformat As New StringFormat
-        sformat.FormatFlags = StringFormatFlags.DirectionVertical
-        sformat.Alignment = StringAlignment.Far
-        g.DrawString(sText, oFont, New SolidBrush(ForeColor), x, y, sformat)
+        Using sformat As New StringFormat, oBrush As New SolidBrush(ForeColor)
+            sformat.FormatFlags = StringFormatFlags.DirectionVertical
+            sformat.Alignment = StringAlignment.Far
+            g.DrawString(sText, oFont, oBrush, x, y, sformat)
+        End Using
     End Sub
 
     Private Sub but_OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles but_OK.Click

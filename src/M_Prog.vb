@@ -66,7 +66,9 @@ Module M_Prog
         Try
             Dim Bitmap As New System.Drawing.Bitmap(hPanel.Width, hPanel.Height)
             Dim G As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(Bitmap)
-            G.FillRectangle(New System.Drawing.Drawing2D.LinearGradientBrush(hPanel.ClientRectangle, clr1, clr2, clrPosition), hPanel.ClientRectangle)
+            Using oBrush As New System.Drawing.Drawing2D.LinearGradientBrush(hPanel.ClientRectangle, clr1, clr2, clrPosition)
+                G.FillRectangle(oBrush, hPanel.ClientRectangle)
+            End Using
             hPanel.BackgroundImage = Bitmap
           
             G.Dispose()
@@ -81,7 +83,9 @@ Module M_Prog
         Try
             Dim Bitmap As New System.Drawing.Bitmap(hPanel.Width, hPanel.Height)
             Dim G As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(Bitmap)
-            G.FillRectangle(New System.Drawing.Drawing2D.LinearGradientBrush(hPanel.ClientRectangle, clr1, clr2, clrPosition), hPanel.ClientRectangle)
+            Using oBrush As New System.Drawing.Drawing2D.LinearGradientBrush(hPanel.ClientRectangle, clr1, clr2, clrPosition)
+                G.FillRectangle(oBrush, hPanel.ClientRectangle)
+            End Using
             hPanel.BackgroundImage = Bitmap
 
             G.Dispose()
@@ -118,7 +122,7 @@ Module M_Prog
                 Else
                     Return CInt(c.Tag)
                 End If
-            Case CByte(3)
+            Case "l"
                 If c.Tag = Long.MinValue Then
                     Return DBNull.Value
                 Else

@@ -18,6 +18,7 @@ Class clsAutoStart
                 Reg = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
                 Reg.SetValue(My.Application.Info.ProductName, "")
             End If
+            Reg.Close()
         End Set
 
 
@@ -27,6 +28,7 @@ Class clsAutoStart
 
             Reg = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
             regValue = Reg.GetValue(My.Application.Info.ProductName, "")
+            Reg.Close()
 
             ' An empty value counts as off, so writing an empty string turns the start off.
             If regValue Is Nothing OrElse regValue.ToString.Length = 0 Then

@@ -42,7 +42,7 @@ Public Class clsXORCrypt
     K = NewKey.ToCharArray()
 
     For I = 0 To T.GetUpperBound(0)
-      TmpString = TmpString & Chr(Asc(T(I)) Xor Asc(K(I)))
+      TmpString = TmpString & ChrW(AscW(T(I)) Xor AscW(K(I)))
     Next
 
     Crypt = TmpString
