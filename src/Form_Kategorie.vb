@@ -96,7 +96,7 @@ Public Class Form_Kategorie
 
     End Sub
 
-    Private Sub Form_Software_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub Form_Kategorie_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         Dim i As Byte
         Dim cmsg As String
 
@@ -271,7 +271,7 @@ Public Class Form_Kategorie
         Result = eAenderArt.Abbruch
         Me.Close()
     End Sub
-    Private Sub Form_Link_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub Form_Kategorie_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         If MainformTopMostTemp Then
             MainForm.TopMost = True

@@ -501,7 +501,7 @@ Partial Public Class Form_Main
         Kat_Form.Dispose()
     End Sub
 
-    Private Sub tvTables_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TreeView1.MouseDown
+    Private Sub TreeView1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TreeView1.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Right Then
             ' Den angeklickten TreeNode holen.
             Dim hti As TreeViewHitTestInfo = TreeView1.HitTest(e.X, e.Y)
@@ -597,7 +597,7 @@ Partial Public Class Form_Main
         Link_Aufruf(eAenderArt.Neu)
 
     End Sub
-    Private Sub EintragHinzufügenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkEintragHinzufügenTSMI.Click
+    Private Sub LinkEintragHinzufügenTSMI_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkEintragHinzufügenTSMI.Click
 
         ' Link hinzufügen
         ' ==============================================================================================================================
@@ -606,14 +606,14 @@ Partial Public Class Form_Main
 
     End Sub
 
-    Private Sub EintragÄndernToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkAendernTSMI.Click
+    Private Sub LinkAendernTSMI_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkAendernTSMI.Click
         ' Link ändern
         ' ====================================================================================================================================
 
         Link_Aufruf(eAenderArt.Aendern)
     End Sub
 
-    Private Sub EintToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLoeschenTSMI.Click
+    Private Sub LinkLoeschenTSMI_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLoeschenTSMI.Click
         Link_Aufruf(eAenderArt.Loeschen)
     End Sub
 

@@ -55,7 +55,7 @@ Partial Public Class Form_Main
     End Sub
 
  
-    Private Sub TSBut_Explorer_Click_1(sender As Object, e As EventArgs) Handles TSBut_Explorer.Click
+    Private Sub TSBut_Explorer_Click(sender As Object, e As EventArgs) Handles TSBut_Explorer.Click
         Try
             Call Process.Start("explorer.exe")
         Catch ex As Exception
@@ -188,7 +188,7 @@ Partial Public Class Form_Main
         Me.WindowState = FormWindowState.Minimized
     End Sub
 
-    Private Sub ToolStripButton5_Click(sender As Object, e As EventArgs) Handles TSB_TopMost.Click
+    Private Sub TSB_TopMost_Click(sender As Object, e As EventArgs) Handles TSB_TopMost.Click
        
         If Me.TopMost Then
             Me.TSB_TopMost.Image = My.Resources.SendToBackHS
@@ -202,7 +202,7 @@ Partial Public Class Form_Main
     End Sub
   
 
-    Private Sub ToolStripButton6_Click(sender As Object, e As EventArgs) Handles TSB_BaumSichtbar.Click
+    Private Sub TSB_BaumSichtbar_Click(sender As Object, e As EventArgs) Handles TSB_BaumSichtbar.Click
         If Me.SplitContainer1.Panel1Collapsed Then
             Me.SplitContainer1.Panel1Collapsed = False
             ' The form grows or shrinks by the tree width, so the right panel keeps its width.
@@ -216,7 +216,7 @@ Partial Public Class Form_Main
 
     End Sub
 
-    Private Sub TSMI_alle_oeffnen_Click_1(sender As Object, e As EventArgs) Handles TSMI_alle_oeffnen.Click
+    Private Sub TSMI_alle_oeffnen_Click(sender As Object, e As EventArgs) Handles TSMI_alle_oeffnen.Click
         
         Dim zz As New Class_DBTabelle("Links", oDB.Conn)
 

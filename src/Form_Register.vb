@@ -14,7 +14,7 @@ Public Class Form_Register
 
     '-----------------------------------------------------------------
     '--- Ereignisdefinitionen Inhalt Geändert
-    Public Event ValueChangedFFF(ByVal obj As System.Object, ByVal data As Boolean)
+    Public Event ValueChanged(ByVal obj As System.Object, ByVal data As Boolean)
     Private Geaendert As Boolean = False   'für Ueberwachung
     Public Property Inhalt_geaendert() As Boolean   'Ueberwachung
         Get
@@ -24,7 +24,7 @@ Public Class Form_Register
             Geaendert = value
             ' While Start is True, the values written during loading raise no change event.
             If Not Start Then
-                RaiseEvent ValueChangedFFF(Me, value)
+                RaiseEvent ValueChanged(Me, value)
             End If
         End Set
     End Property
@@ -152,7 +152,7 @@ Public Class Form_Register
     End Sub
 
     '--- Fenster Aktivierung prüfen
-    Private Sub Form_Software_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub Form_Register_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         ' In delete mode the confirmation opens as soon as the window appears. Answering No
         ' switches to editing and leaves the dialog open.
         If Aenderart = M_Prog.eAenderArt.Loeschen Then
@@ -282,7 +282,7 @@ Public Class Form_Register
         Me.Close()
     End Sub
 
-    Private Sub Form_Link_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub Form_Register_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Only restore TopMost if Aufruf switched it off.
         If MainformTopMostTemp Then
             MainForm.TopMost = True      'wg. Modal
