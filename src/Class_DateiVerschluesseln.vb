@@ -28,11 +28,11 @@ Class Class_DateiVerschluesseln
     oAes.GenerateIV()
     fsEncrypted.Write(oAes.IV, 0, oAes.IV.Length)
     'Create an AES encryptor from this instance
-    Dim desencrypt As ICryptoTransform = oAes.CreateEncryptor()
+    Dim aesencrypt As ICryptoTransform = oAes.CreateEncryptor()
     'Create crypto stream set to read and do a 
     'AES encryption transform on incoming bytes.
     Dim cryptostream As New CryptoStream(fsEncrypted, _
-         desencrypt, CryptoStreamMode.Write)
+         aesencrypt, CryptoStreamMode.Write)
     'Read contents of the input file.
     Dim bytearrayinput(CInt(fsInput.Length - 1)) As Byte
     fsInput.Read(bytearrayinput, 0, bytearrayinput.Length)
@@ -53,12 +53,12 @@ Class Class_DateiVerschluesseln
     fsread.Read(bIV, 0, bIV.Length)
     oAes.IV = bIV
     'Create an AES decryptor from this instance
-    Dim desdencrypt As ICryptoTransform = _
+    Dim aesdecrypt As ICryptoTransform = _
         oAes.CreateDecryptor()
     'Create crypto stream set to read and do a 
     'AES decryption transform on incoming bytes.
     Dim cryptostreamDecr As New CryptoStream(fsread, _
-          desdencrypt, CryptoStreamMode.Read)
+          aesdecrypt, CryptoStreamMode.Read)
     ' Write the decrypted bytes unchanged to the output file.
     Dim fsDecrypted As New FileStream(sOutputFilename, _
         FileMode.Create, FileAccess.Write)

@@ -384,15 +384,15 @@ Public Class Form_Einstellungen
     End Sub
 
     ''' <summary>
-    ''' HG True is stored as "True", meaning the window stays in the foreground. Daten_laden
+    ''' Vordergrund True is stored as "True", meaning the window stays in the foreground. Daten_laden
     ''' compares against exactly that text.
     ''' </summary>
-    Private Sub ImVordergrund_speichern(HG As Boolean)
+    Private Sub ImVordergrund_speichern(Vordergrund As Boolean)
         Dim oDirInfo1 As New IO.DirectoryInfo(My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData)
         Dim Ebene1 As String = oDirInfo1.Parent.FullName
 
         Dim oDatei As New Class_Datei
-        oDatei.INIWrite(IO.Path.Combine(Ebene1, "starter.ini"), "Einstellungen", "ImVordergrund", HG.ToString)
+        oDatei.INIWrite(IO.Path.Combine(Ebene1, "starter.ini"), "Einstellungen", "ImVordergrund", Vordergrund.ToString)
         oDatei = Nothing
     End Sub
 

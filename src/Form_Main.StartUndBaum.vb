@@ -233,7 +233,7 @@ Partial Public Class Form_Main
             End If
             ' newNode is Nothing when a locked row was skipped.
             If Not IsNothing(newNode) Then
-                ReadAllDirectories(newNode)
+                AlleUnterkategorienEinlesen(newNode)
             End If
         Next
         TabNichtAufrufen = True
@@ -258,21 +258,21 @@ Partial Public Class Form_Main
 
     End Sub
 
-    Private Sub ReadAllDirectories(ByVal tn As TreeNode)
+    Private Sub AlleUnterkategorienEinlesen(ByVal tn As TreeNode)
 
         ' Only a node without children is filled, so no node is filled twice. The recursion then
         ' descends into the new children.
         If tn.Nodes.Count = 0 Then
-            ReadDirectories(tn)
+            UnterkategorienEinlesen(tn)
         End If
 
         ' Recursive Prozedur aufrufen:
         For Each SubNode As TreeNode In tn.Nodes
-            ReadAllDirectories(SubNode)
+            AlleUnterkategorienEinlesen(SubNode)
         Next
     End Sub
 
-    Private Sub ReadDirectories(ByVal tn As TreeNode)
+    Private Sub UnterkategorienEinlesen(ByVal tn As TreeNode)
         Dim ii As Integer
         Dim newNode As TreeNode = Nothing
 
@@ -297,7 +297,7 @@ Partial Public Class Form_Main
                     End If
                 Catch ex As Exception
                 End Try
-            Next ' für jedes gefundene Unterverzeichnis einen Sub.-Knoten anhängen
+            Next ' für jede gefundene Unterkategorie einen Sub.-Knoten anhängen
             ' Each filled node is expanded here. Shown later collapses or expands the whole tree
             ' by setting.
             tn.Expand()

@@ -87,8 +87,8 @@ Partial Public Class Form_Main
     End Sub
     
     Private Sub TSB_haeufigste_Click(sender As Object, e As EventArgs)
-        Dim aa As String = ""
-        Dim rr As OleDbDataReader
+        Dim Liste As String = ""
+        Dim RDR As OleDbDataReader
 
         Dim strSql As String = "SELECT TOP 7 * FROM Links ORDER BY lon_Aufrufe DESC"
         Dim myCmd As New OleDbCommand(strSql, oDB.Conn)
@@ -99,13 +99,13 @@ Partial Public Class Form_Main
             If oDB.Conn.State <> ConnectionState.Open Then oDB.Conn.Open()
 
 
-            rr = myCmd.ExecuteReader()
-            Using rr
-                Do While rr.Read
+            RDR = myCmd.ExecuteReader()
+            Using RDR
+                Do While RDR.Read
                     Try
                         ' Rows whose fields cannot be joined into text, such as null values, are
                         ' skipped.
-                        aa += vbCrLf + rr.Item("txt_UrlPfad") + " | " + rr.Item("lon_Aufrufe").ToString
+                        Liste += vbCrLf + RDR.Item("txt_UrlPfad") + " | " + RDR.Item("lon_Aufrufe").ToString
                     Catch ex As Exception
 
                     End Try
@@ -116,7 +116,7 @@ Partial Public Class Form_Main
             If oDB.Conn.State = ConnectionState.Open Then oDB.Conn.Close()
         End Try
 
-        MessageBox.Show(aa)
+        MessageBox.Show(Liste)
 
     End Sub
 #End Region
@@ -218,11 +218,11 @@ Partial Public Class Form_Main
 
     Private Sub TSMI_alle_oeffnen_Click(sender As Object, e As EventArgs) Handles TSMI_alle_oeffnen.Click
         
-        Dim zz As New Class_DBTabelle("Links", oDB.Conn)
+        Dim LinksDT As New Class_DBTabelle("Links", oDB.Conn)
 
         ' Locked entries are left out, and the links open in the order of lon_lfdNr.
-        zz.DT_aus_DB_fuellen("SELECT * FROM Links WHERE id__idRegister={Guid {" & SelTab.ToString & "}} AND jn__Gesperrt=False ORDER BY lon_lfdNr", False)
-        For Each R As DataRow In zz.Get_DT.Rows
+        LinksDT.DT_aus_DB_fuellen("SELECT * FROM Links WHERE id__idRegister={Guid {" & SelTab.ToString & "}} AND jn__Gesperrt=False ORDER BY lon_lfdNr", False)
+        For Each R As DataRow In LinksDT.Get_DT.Rows
             OeffneLink(R.Item("txt_UrlPfad"))
         Next
 
@@ -317,9 +317,9 @@ Weiterdo:
 
     End Sub
     Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
-        Dim zz As New Form_DataGridView(ot_Links.Get_DT)
-        zz.ShowDialog()
-        Call Start()
+        Dim F_DGV As New Form_DataGridView(ot_Links.Get_DT)
+        F_DGV.ShowDialog()
+        Call FenstertitelAnzeigen()
 
     End Sub
 
@@ -423,7 +423,7 @@ Weiterdo:
                         "Nur die Position dieser Fenster werden gespeichert. ", "Speichern", MessageBoxButtons.OKCancel) = DialogResult.Cancel _
                         Then Exit Sub
 
-        Dim zz As Integer = 0 'Anzahl der gespeicherten Fenster
+        Dim AnzahlFenster As Integer = 0 'Anzahl der gespeicherten Fenster
 
         For Each PR As Process In System.Diagnostics.Process.GetProcesses()
             If PR.MainWindowTitle <> String.Empty Then
@@ -449,7 +449,7 @@ Weiterdo:
                         Zeile("lon_breite") = wRect.Right - wRect.Left
                         Zeile("lon_hoehe") = wRect.Bottom - wRect.Top
 
-                        zz += 1
+                        AnzahlFenster += 1
                     Else 'Wenn es keine ID gibt, oder das Fenster noch nicht vorhanden ist
                         If IO.Path.GetFileNameWithoutExtension(Zeile("txt_urlpfad")) <> "" AndAlso InStr(PR.MainWindowTitle, IO.Path.GetFileNameWithoutExtension(Zeile("txt_urlpfad"))) > 0 Then
 
@@ -465,7 +465,7 @@ Weiterdo:
                             Zeile("lon_breite") = wRect2.Right - wRect2.Left
                             Zeile("lon_hoehe") = wRect2.Bottom - wRect2.Top
 
-                            zz += 1
+                            AnzahlFenster += 1
 
                         Else
 
@@ -481,7 +481,7 @@ Weiterdo:
     End Sub
 
 
-    Friend Sub Start()
+    Friend Sub FenstertitelAnzeigen()
 
         StringListe.Clear()
         alleStrings = ""

@@ -16,7 +16,7 @@ Public Class Form_Update
     Private neueHauptversion As Boolean = False
     Private Downgeloadet As Boolean = False
     Private InstallMoeglich As Boolean = False
-    Private jn As Boolean = False
+    Private BlaetternFrei As Boolean = False
 
     Sub New(ByVal sProduktSeitenURL1 As String, ByVal sProduktbezInIni1 As String)
         MyBase.New()
@@ -56,15 +56,15 @@ Public Class Form_Update
             ByVal e As System.Windows.Forms.TabControlCancelEventArgs) _
             Handles TabControl1.Deselecting
         ' Tab-Blättern verhindern
-        If Not jn Then e.Cancel = True
+        If Not BlaetternFrei Then e.Cancel = True
     End Sub
 
     Private Sub blaettern(ByVal weiter As Boolean)
 
         ' zur nächsten Seite blättern
-        ' jn=true schaltet das Tab-Blättern frei.
+        ' BlaetternFrei=True schaltet das Tab-Blättern frei.
 
-        jn = True
+        BlaetternFrei = True
         With Me.TabControl1
             If weiter Then
                 If .SelectedIndex < .TabCount - 1 Then
@@ -75,7 +75,7 @@ Public Class Form_Update
                 If .SelectedIndex > 0 Then .SelectedIndex = .SelectedIndex - 1
             End If
         End With
-        jn = False
+        BlaetternFrei = False
     End Sub
 
     Private Sub but_Pruefen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles but_Pruefen.Click

@@ -74,16 +74,16 @@ Module Service
         ' calls matters.
         Dim cmd As New OleDbCommand("SELECT txt_Text, lon_IdentNr FROM Listen WHERE txt_Kategorie =? ORDER BY byt_Nr", oDB.Conn)
         cmd.Parameters.AddWithValue("@Kategorie", Trim(sKategorie))
-        Dim TextStringOdeZahl As Boolean = Nothing
+        Dim TextStringOderZahl As Boolean = Nothing
         com.DataSource = Nothing
         com.Items.Clear()
         'Berechne
         If Mid(com.Name, 4, 1).ToLower = "i" Then
-            TextStringOdeZahl = False
+            TextStringOderZahl = False
         Else
-            TextStringOdeZahl = True
+            TextStringOderZahl = True
         End If
-        If TextStringOdeZahl = False Then '------                 ----------------------
+        If TextStringOderZahl = False Then '------                 ----------------------
             Try
                 '----------------------- gebundene Liste intdeso
                 Dim items As ArrayList = New ArrayList
@@ -152,16 +152,16 @@ Module Service
         Dim Reader As OleDbDataReader
         Dim cmd As New OleDbCommand("SELECT txt_Text, lon_IdentNr FROM Listen WHERE txt_Kategorie =? ORDER BY byt_Nr", oDB.Conn)
         cmd.Parameters.AddWithValue("@Kategorie", Trim(sKategorie))
-        Dim TextStringOdeZahl As Boolean = Nothing
+        Dim TextStringOderZahl As Boolean = Nothing
         com.DataSource = Nothing
         com.Items.Clear()
         'Berechne
         If Mid(com.Name, 4, 1).ToLower = "i" Then
-            TextStringOdeZahl = False
+            TextStringOderZahl = False
         Else
-            TextStringOdeZahl = True
+            TextStringOderZahl = True
         End If
-        If TextStringOdeZahl = False Then '------                 ----------------------
+        If TextStringOderZahl = False Then '------                 ----------------------
             Try
                 '----------------------- gebundene Liste intdeso
                 Dim items As ArrayList = New ArrayList
