@@ -360,20 +360,16 @@ Weiterdo:
 
                     'Ist der Prozess vorhanden
                     If Not IsDBNull(Zeile("lon_processID")) AndAlso PR.Id = Zeile("lon_processID") Then
-                        Dim PH As Integer = CType(PR.Id, IntPtr)
-
-
                         ' FindWindow returns the first top-level window with this title, which
                         ' need not belong to PR if titles repeat.
-                        PH = CType(FindWindow(Nothing, PR.MainWindowTitle), IntPtr)
+                        Dim PH As IntPtr = FindWindow(Nothing, PR.MainWindowTitle)
 
                         Try
                             If IsNumeric(Zeile("lon_X")) AndAlso IsNumeric(Zeile("lon_Y")) AndAlso
                                         IsNumeric(Zeile("lon_breite")) AndAlso IsNumeric(Zeile("lon_hoehe")) Then
 
-                                ' -2 is HWND_NOTOPMOST. The stored width and height are passed as
-                                ' the new window size.
-                                SetWindowPos(PH, CType(-2, IntPtr), Zeile("lon_X"), Zeile("lon_Y"), Zeile("lon_breite"), Zeile("lon_hoehe"), SWP_SHOWWINDOW)
+                                ' The stored width and height are passed as the new window size.
+                                SetWindowPos(PH, CType(HWND_NOTOPMOST, IntPtr), Zeile("lon_X"), Zeile("lon_Y"), Zeile("lon_breite"), Zeile("lon_hoehe"), SWP_SHOWWINDOW)
 
                             End If
                         Catch ex As Exception
@@ -385,13 +381,12 @@ Weiterdo:
                         ' empty name part matches no window.
                         If IO.Path.GetFileNameWithoutExtension(Zeile("txt_urlpfad")) <> "" AndAlso InStr(PR.MainWindowTitle, IO.Path.GetFileNameWithoutExtension(Zeile("txt_urlpfad"))) > 0 Then
 
-                            Dim PH As Integer = CType(PR.Id, IntPtr)
-                            PH = CType(FindWindow(Nothing, PR.MainWindowTitle), IntPtr)
+                            Dim PH As IntPtr = FindWindow(Nothing, PR.MainWindowTitle)
 
                             Try
                                 If IsNumeric(Zeile("lon_X")) AndAlso IsNumeric(Zeile("lon_Y")) AndAlso
                                        IsNumeric(Zeile("lon_breite")) AndAlso IsNumeric(Zeile("lon_hoehe")) Then _
-                                      SetWindowPos(PH, CType(-2, IntPtr), Zeile("lon_X"), Zeile("lon_Y"), Zeile("lon_breite"), Zeile("lon_hoehe"), SWP_SHOWWINDOW)
+                                      SetWindowPos(PH, CType(HWND_NOTOPMOST, IntPtr), Zeile("lon_X"), Zeile("lon_Y"), Zeile("lon_breite"), Zeile("lon_hoehe"), SWP_SHOWWINDOW)
 
                             Catch ex As Exception
 
@@ -435,7 +430,7 @@ Weiterdo:
 
                     'Ist der Prozess vorhanden
                     If Not IsDBNull(Zeile("lon_processID")) AndAlso PR.Id = Zeile("lon_processID") Then
-                        Dim PH As Integer = CType(FindWindow(Nothing, PR.MainWindowTitle), IntPtr)
+                        Dim PH As IntPtr = FindWindow(Nothing, PR.MainWindowTitle)
 
                         GetWindowRect(PH, wRect)
                         Zeile("lon_X") = wRect.Left
@@ -453,7 +448,7 @@ Weiterdo:
                     Else 'Wenn es keine ID gibt, oder das Fenster noch nicht vorhanden ist
                         If IO.Path.GetFileNameWithoutExtension(Zeile("txt_urlpfad")) <> "" AndAlso InStr(PR.MainWindowTitle, IO.Path.GetFileNameWithoutExtension(Zeile("txt_urlpfad"))) > 0 Then
 
-                            Dim PH As Integer = CType(FindWindow(Nothing, PR.MainWindowTitle), IntPtr)
+                            Dim PH As IntPtr = FindWindow(Nothing, PR.MainWindowTitle)
 
                             GetWindowRect(PH, wRect2)
                             Zeile("lon_X") = wRect2.Left

@@ -68,10 +68,10 @@ Namespace DB
 
 
                         '==========================================================
-                    Case 4
+                    Case DBVersion
                     ' The database is newer than this program, so it is left untouched and the
                     ' start is refused.
-                    Case Is > 4
+                    Case Is > DBVersion
                         Dim MeldeText As String = _
                         "Sie arbeiten mit einer für die verwendete Datenbank zu alten Programmversion. " & vbCrLf & _
                         "Datenbank-Version: " & DB_Version.ToString & "     Programm-Version: " & _
