@@ -196,7 +196,7 @@ Public Class Form_Einstellungen
 
         MessageBox.Show(("Der Pfad zur Datenbank wurde geändert von " & vbNewLine &
                    altPfad.ToString & vbNewLine & "zu:" & vbNewLine & neuPfad.ToString), "Datenbankpfad ändern", MessageBoxButtons.OK, MessageBoxIcon.Information)
-        Dim q1 = MessageBox.Show("Das Programm wird jetzt neu gestartet.", "Ändern des Datenbank-Pfades")
+        MessageBox.Show("Das Programm wird jetzt neu gestartet.", "Ändern des Datenbank-Pfades")
         NeuStarten()
 
     End Sub

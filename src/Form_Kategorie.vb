@@ -173,7 +173,7 @@ Public Class Form_Kategorie
     End Sub
 
     Private Sub Ende()
-        Dim IDParentNeu As Guid, o As Object, cSql As String, l As Integer, iresult As Integer
+        Dim o As Object, cSql As String
         '--------------------------------------------------------------------
 
         If Aenderart <> eAenderArt.Loeschen Then
@@ -204,7 +204,7 @@ Public Class Form_Kategorie
         If Aenderart = eAenderArt.Loeschen Then
             ' Removes the deleted category's Register rows. The check in Shown already refused
             ' deletion while any of them held links.
-            iresult = Class_DBCmd.db_ExecuteNonQuery("DELETE * FROM Register WHERE id__idBaum={Guid {" & oA.ID.ToString & "}}", oDB.Conn)
+            Class_DBCmd.db_ExecuteNonQuery("DELETE * FROM Register WHERE id__idBaum={Guid {" & oA.ID.ToString & "}}", oDB.Conn)
         End If
 
         ID = oA.ID
@@ -244,20 +244,17 @@ Public Class Form_Kategorie
     '################################################################################################################
     Private Sub DatenFromFormToObj()
         Dim ex As Exception
-        Dim x As cBaum
         '-----------------------------------------------------------------------
         Try
 
             'Kategorie Objekt mit Daten füllen
 
-            x = oA
-            With x
+            With oA
                 .Bezeichnung = txt_Bezeichnung.Tag
                 .Parent = comGuebergOE.Tag
                 ' Reads the Tag written by STEtoTag in Ende, not the checkbox itself.
                 .gesperrt = CBool(chk_gesperrt.Tag)
             End With
-            x = Nothing
 
         Catch ex
             Class_Fehler.Fehler(ex, "Form_Baum > DatenFromFormToObj")

@@ -91,7 +91,6 @@ Public Class Form_Link
     ''' </summary>
     Private Sub DatenLesen()
         '---------------------------------------------------
-        Dim i As Integer
 
         If AenderArt = M_Prog.eAenderArt.Neu Then
 
@@ -237,7 +236,7 @@ Public Class Form_Link
             Handles but_Aufrufen.Click
         '============================================================================
         Dim s, s2 As String
-        Dim i, j As Integer
+        Dim j As Integer
 
         ' The trailing space marks a program with arguments. The text is split after the first
         ' ".exe", e.g. "c:\tools\app.exe -x" gives program "c:\tools\app.exe" and arguments "-x".
@@ -245,7 +244,7 @@ Public Class Form_Link
         If txt_Link.Text.ToLower.Trim.Contains(".exe ") Then
             Dim ProzessName As String
             Dim FilePfad As String
-            s = txt_Link.Text.ToString.ToLower.Trim
+            s = txt_Link.Text.ToLower.Trim
             j = InStr(s, ".exe") : s2 = Mid(s, 1, j + 3).Trim : s = Mid(s, j + 4).Trim
             ' ".exe " with nothing after it is started like any other target.
             If s = "" Then GoTo Weiter
@@ -289,7 +288,7 @@ Weiter:
     End Sub
 
     Private Sub ENDE()
-        Dim s, sSQL As String
+        Dim sSQL As String
         Dim AnzahlVorhanden As Object
 
         ' TextSetzen must run before STEtoTag so a generated caption reaches the Tag. Validierung
@@ -401,7 +400,6 @@ Weiter:
         '====================================================================
         ' Eigenschaften des Objekts (oLi) auf die Werte des Forms setzen.
         '====================================================================
-        Dim sTemp As String
         Try
             With oLi                                        ' Objekt, auf das sich alles bezieht.
 

@@ -367,21 +367,12 @@ Partial Public Class Form_Main
     End Sub
     Public Sub NeuenWurzelEintragHinzufuegen()
         Dim SN As System.Guid = System.Guid.Empty   ' ID für den Eintrag nach Insert
-        Dim Bez As String
-        Dim LastNode As System.Guid
         Dim Kat_Form As New Form_Kategorie
         ' Both IDs are empty, so the new category is created at root level.
         Kat_Form.Aufruf(eAenderArt.Neu, Guid.Empty, Guid.Empty)
         If Kat_Form.Result = eAenderArt.Abbruch Then Kat_Form.Dispose() : Exit Sub '    beendet die Routine
 
-        Bez = Kat_Form.txt_Bezeichnung.Text
         SN = Kat_Form.ID
-
-        If IsNothing(aTN) Then
-            LastNode = Guid.Empty
-        Else
-            LastNode = CType(aTN.Tag, System.Guid)
-        End If
 
         ' The tree is reloaded with the new ID SN so that the new entry becomes the selected node.
         TreeView_Einlesen(SN, Guid.Empty)
@@ -392,7 +383,6 @@ Partial Public Class Form_Main
     Private Sub TSMI_Neu_untergeordnet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSMI_Neu_untergeordnet.Click
         Dim Bez As String
         Dim SN As Guid = Guid.Empty   ' ID für den Eintrag nach Insert
-        Dim LastNode As System.Guid
         ' aTN is only set by a right-click in the tree, so these menu actions apply to the last
         ' right-clicked node.
         If IsNothing(aTN) Then Exit Sub
@@ -405,12 +395,6 @@ Partial Public Class Form_Main
 
         Bez = Kat_Form.txt_Bezeichnung.Text
         SN = Kat_Form.ID
-
-        If IsNothing(aTN) Then
-            LastNode = Guid.Empty
-        Else
-            LastNode = CType(aTN.Tag, System.Guid)
-        End If
 
         TreeView_Einlesen(SN, Guid.Empty)
         If Not IsNothing(TreeView1.SelectedNode) Then TreeView1.SelectedNode.EnsureVisible()
@@ -445,12 +429,6 @@ Partial Public Class Form_Main
         Bez = Kat_Form.txt_Bezeichnung.Text
         SN = Kat_Form.ID
 
-        If IsNothing(aTN.Parent) Then
-            LastNode = Guid.Empty
-        Else
-            LastNode = CType(aTN.Parent.Tag, System.Guid)
-        End If
-
         TreeView_Einlesen(SN, Guid.Empty)
         If Not IsNothing(TreeView1.SelectedNode) Then TreeView1.SelectedNode.EnsureVisible()
 
@@ -461,7 +439,6 @@ Partial Public Class Form_Main
     Private Sub TSMI_Aendern_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSMI_Aendern.Click
         Dim Bez As String
         Dim SN As Guid = Guid.Empty   ' ID für den Eintrag nach Insert
-        Dim LastNode As System.Guid
 
         If IsNothing(aTN) Then Exit Sub
         Dim Kat_Form As New Form_Kategorie
@@ -473,12 +450,6 @@ Partial Public Class Form_Main
         ' The node text is updated at once, before the tree is reloaded.
         aTN.Text = Bez
         SN = Kat_Form.ID
-
-        If IsNothing(aTN.Parent) Then
-            LastNode = Guid.Empty
-        Else
-            LastNode = CType(aTN.Parent.Tag, System.Guid)
-        End If
 
         TreeView_Einlesen(SN, Guid.Empty)
         If Not IsNothing(TreeView1.SelectedNode) Then TreeView1.SelectedNode.EnsureVisible()

@@ -104,9 +104,9 @@ Partial Public Class Form_Main
         Try
             ' Sub-item 1 holds the target that is started. A failure shows the message together
             ' with that target.
-            Process.Start(CType(sender, ListView).SelectedItems(0).SubItems(1).Text.ToString)
+            Process.Start(CType(sender, ListView).SelectedItems(0).SubItems(1).Text)
         Catch ex As Exception
-            MessageBox.Show(ex.Message & vbCrLf & vbCrLf & CType(sender, ListView).SelectedItems(0).SubItems(1).Text.ToString, "Fehler")
+            MessageBox.Show(ex.Message & vbCrLf & vbCrLf & CType(sender, ListView).SelectedItems(0).SubItems(1).Text, "Fehler")
         End Try
 
     End Sub
@@ -141,9 +141,9 @@ Partial Public Class Form_Main
         End If
         ' Sub-item 2 holds the running number. Without a numeric value there is nothing to
         ' compare, so the move is dropped.
-        If Not IsNumeric(CType(TabControl1.SelectedTab.Controls(0), ListView).SelectedItems(0).SubItems(2).Text.ToString) Then Exit Sub
+        If Not IsNumeric(CType(TabControl1.SelectedTab.Controls(0), ListView).SelectedItems(0).SubItems(2).Text) Then Exit Sub
 
-        Dim lfdNrVorhanden As Integer = CType(CType(TabControl1.SelectedTab.Controls(0), ListView).SelectedItems(0).SubItems(2).Text.ToString, Integer)
+        Dim lfdNrVorhanden As Integer = CType(CType(TabControl1.SelectedTab.Controls(0), ListView).SelectedItems(0).SubItems(2).Text, Integer)
         ' -1 means no lower number has been found yet. The loop keeps the largest number that is
         ' still below the selected one, which is the gap-tolerant "previous" entry.
         Dim lfdNrNachher As Integer = -1
@@ -196,7 +196,6 @@ Partial Public Class Form_Main
 
     Private Sub LinkNachUnten_TSMI_Click(sender As Object, e As EventArgs) Handles LiNachUnten_TSMI.Click
         If But_List = True Then Exit Sub
-        If But_List = True Then Exit Sub
         If TabControl1.TabPages.Count = 0 Then Exit Sub
         Dim ID_Tab_vorh As Guid = CType(TabControl1.SelectedTab.Tag, Guid)
         If CType(TabControl1.SelectedTab.Controls(0), ListView).SelectedItems.Count > 0 Then
@@ -208,9 +207,9 @@ Partial Public Class Form_Main
             Meldung.Show(" ", TabControl1.SelectedTab.Controls(0), 30, 60, 2000)
             Exit Sub
         End If
-        If Not IsNumeric(CType(TabControl1.SelectedTab.Controls(0), ListView).SelectedItems(0).SubItems(2).Text.ToString) Then Exit Sub
+        If Not IsNumeric(CType(TabControl1.SelectedTab.Controls(0), ListView).SelectedItems(0).SubItems(2).Text) Then Exit Sub
 
-        Dim lfdNrVorhanden As Integer = CType(CType(TabControl1.SelectedTab.Controls(0), ListView).SelectedItems(0).SubItems(2).Text.ToString, Integer)
+        Dim lfdNrVorhanden As Integer = CType(CType(TabControl1.SelectedTab.Controls(0), ListView).SelectedItems(0).SubItems(2).Text, Integer)
         ' 1000 means no higher number has been found yet. The loop keeps the smallest number above
         ' the selected one, the nearest entry below it in the list.
         Dim lfdNrNachher As Integer = 1000
@@ -294,10 +293,10 @@ Partial Public Class Form_Main
             Dim lnrNach As Integer
             If IsNumeric(r) Then lnrNach = CInt(r) Else lnrNach = 0
             Dim str() As String = {"Update Baum SET lon_lfdNr=", lnrNach.ToString, " WHERE ID={Guid {", aTN.Tag.ToString, "}}"}
-            Dim anz = db_ExecuteNonQuery(String.Concat(str), oDB.conn)
+            db_ExecuteNonQuery(String.Concat(str), oDB.conn)
 
             str = {"Update Baum SET lon_lfdNr=", lnrVor.ToString, " WHERE ID={Guid {", ID_Nach.ToString, "}}"}
-            anz = db_ExecuteNonQuery(String.Concat(str), oDB.conn)
+            db_ExecuteNonQuery(String.Concat(str), oDB.conn)
             TreeView1.SuspendLayout()
             TreeView_Einlesen(aTN.Tag, Guid.Empty)
             aTN.EnsureVisible()

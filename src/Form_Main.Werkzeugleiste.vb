@@ -235,7 +235,7 @@ Partial Public Class Form_Main
     ''' <remarks></remarks>
     Private Sub OeffneLink(URL As String)
 
-        Dim Prozess As New Process
+        Dim Prozess As Process
 
         Try
             'testen ob die ganze Sache mit Prameter ist

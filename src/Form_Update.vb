@@ -68,8 +68,7 @@ Public Class Form_Update
         With Me.TabControl1
             If weiter Then
                 If .SelectedIndex < .TabCount - 1 Then
-                    Dim index = .SelectedIndex
-                    .SelectedIndex = index + 1
+                    .SelectedIndex = .SelectedIndex + 1
                 End If
             Else
                 If .SelectedIndex > 0 Then .SelectedIndex = .SelectedIndex - 1
@@ -254,7 +253,7 @@ Public Class Form_Update
             Dim ofd = New SaveFileDialog
             ofd.InitialDirectory = My.Computer.FileSystem.SpecialDirectories.Temp
             ofd.Filter = "MSI-/Exe-Dateien (*.msi;*.exe)|*.msi;*.exe"
-            ofd.FileName = Path.GetFileName(Path.GetFileName(DownloadFileURL))
+            ofd.FileName = Path.GetFileName(DownloadFileURL)
             If ofd.ShowDialog <> Windows.Forms.DialogResult.OK Then
                 lbl_Download_action.Text = "Download abgebrochen"
                 Exit Sub

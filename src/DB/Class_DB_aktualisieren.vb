@@ -171,8 +171,7 @@ Namespace DB
                 Datenbank.ActiveConnection = myConnection
 
 
-                Dim vTabelle As New ADOX.Table
-                vTabelle = Datenbank.Tables("Links")
+                Dim vTabelle As ADOX.Table = Datenbank.Tables("Links")
                 ' Without this property an empty string cannot be stored in the new column.
                 vTabelle.Columns("txt_Bemerkung").Properties("Jet OLEDB:Allow Zero Length").Value = True
 
@@ -289,8 +288,7 @@ Namespace DB
                 Datenbank.ActiveConnection = myConnection
 
 
-                Dim vTabelle As New ADOX.Table
-                vTabelle = Datenbank.Tables("Links")
+                Dim vTabelle As ADOX.Table = Datenbank.Tables("Links")
                 vTabelle.Columns("txt_S1").Properties("Jet OLEDB:Allow Zero Length").Value = True
                 vTabelle.Columns("txt_S2").Properties("Jet OLEDB:Allow Zero Length").Value = True
 
